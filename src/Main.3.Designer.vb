@@ -1,0 +1,55 @@
+Partial Class Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SC1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SC0 As System.Windows.Forms.SplitContainer
+    Friend WithEvents MN_load_associe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MN_cf_infos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Timer_pp As System.Windows.Forms.Timer
+    Friend WithEvents Timer_TopPlan As System.Windows.Forms.Timer
+    Friend WithEvents Timer_envoiCode As System.Windows.Forms.Timer
+    Friend WithEvents CB_zoomH As System.Windows.Forms.ComboBox
+    Friend WithEvents NUD_zoom As System.Windows.Forms.NumericUpDown
+    Friend WithEvents BT_play As System.Windows.Forms.Button
+    Friend WithEvents BT_playVideo As System.Windows.Forms.Button
+    Friend WithEvents Label_zoomH As System.Windows.Forms.Label
+    Friend WithEvents Label_zoomV As System.Windows.Forms.Label
+    Friend WithEvents NUD_Moyenne As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label_DC As System.Windows.Forms.Label
+    Friend WithEvents ChB_MontreOndes As System.Windows.Forms.CheckBox
+    Friend WithEvents ChB_MontreVideo As System.Windows.Forms.CheckBox
+    Friend WithEvents BT_recaller As System.Windows.Forms.Button
+    Friend WithEvents TB_posCurs As System.Windows.Forms.TextBox
+    Friend WithEvents BT_undo As System.Windows.Forms.Button
+    Friend WithEvents BT_redo As System.Windows.Forms.Button
+    Friend WithEvents TB_raccourcis As System.Windows.Forms.TextBox
+    Friend WithEvents SC2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents PB_extraction As System.Windows.Forms.ProgressBar
+    Friend WithEvents Lab_mode_souris As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MN_traduction As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CTM_pb_insert_st_traduit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Timer_clipboard As System.Windows.Forms.Timer
+    Friend WithEvents Timer_traduction As System.Windows.Forms.Timer
+    Friend WithEvents MN_traduc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSM_Fenetre_deepL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSM_Navigateur As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSM_Nav_chrome As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSM_Nav_Edge As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TSM_Nav_Firefox As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSM_Nav_Opera As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSM_Fenetre_google As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSM_Fenetre_bing As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CTM_pb_sep01 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CTM_pb_traduit_st_ref As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CTM_pb_sep02 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MN_cf_confVal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MN_codage_UTF8NoB As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MN_codage_utf16BE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TSM_Fenetre_reversoCtxt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CTM_pb_sep03 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CTM_pb_traduit_context As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel_masque As System.Windows.Forms.PictureBox
+End Class
