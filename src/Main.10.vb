@@ -447,7 +447,7 @@ endproc:
 	''' Restores the grid from the snapshot before the current undo position. Each snapshot is a
 	''' rows-by-columns string array.
 	''' </summary>
-	Sub MN_undo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MN_undo.Click
+	Sub MN_undo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MN_undo.Click, BT_undo.Click
 		Dim tableau_temp(,) As String
 		Dim selected_cells As List(Of Point)
 		Dim List_temp As List(Of Point)

@@ -10,7 +10,6 @@ Imports System.Security
 Partial Public Class Main
     Inherits System.Windows.Forms.Form
 
-    Private Property mprocess As Process
 
     Dim rep_ref As String = ""
 

@@ -138,10 +138,16 @@ Partial Public Class Main
             tailleEcran(f) = Screen.AllScreens(f).Bounds.Size
             locationEcran(f) = Screen.AllScreens(f).Bounds.Location
         Next
-        t1 = GetDC(IntPtr.Zero)
-        ecranH = GetDeviceCaps(t1, 117)
-        ecranW = GetDeviceCaps(t1, 118)
-        ReleaseDC(t1, IntPtr.Zero)
+        Try
+            t1 = GetDC(IntPtr.Zero)
+            ecranH = GetDeviceCaps(t1, 117)
+            ecranW = GetDeviceCaps(t1, 118)
+            ReleaseDC(t1, IntPtr.Zero)
+        Catch ex As Exception
+            ' Without user32/gdi32 (Mono), the primary screen as Windows Forms reports it.
+            ecranH = Screen.PrimaryScreen.Bounds.Height
+            ecranW = Screen.PrimaryScreen.Bounds.Width
+        End Try
     End Sub
 
     Public Sub DrawAudio()

@@ -71,7 +71,12 @@ Partial Public Class Main
 
     Private Sub Timer_TopPlan_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer_TopPlan.Tick
         Dim id As Integer
-        handle_pp = GetForegroundWindow()
+        Try
+            handle_pp = GetForegroundWindow()
+        Catch ex As Exception
+            ' Without user32 (Mono) the hook sees only this program's own keys, which stay held back.
+            Exit Sub
+        End Try
         GetWindowThreadProcessId(handle_pp, id)
         Dim newP As Process
         newP = Process.GetProcessById(id)

@@ -458,7 +458,7 @@ Partial Public Class Main
         SetForegroundWindow(Me.Handle)
     End Sub
 
-    Private Sub MN_chevauchement_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MN_chevauchement_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MN_chevauchement.Click
         Dim cpt As Integer = 0
         ' An exception ends the scan silently. Rows already changed stay changed and are still
         ' counted below.
@@ -501,7 +501,7 @@ Partial Public Class Main
         aligne(1)
     End Sub
 
-    Private Sub CTM_pb_aligne_sel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CTM_pb_aligne_sel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CTM_pb_aligne_sel.Click
         aligne(0)
     End Sub
 
