@@ -259,7 +259,9 @@ Partial Public Class Main
                 If n.LocalName <> "Array" Then Return False
                 ' The declared array type must be a string array. Items may omit xsi:type, but if
                 ' they carry one it must be xsd:string.
-                If Not CType(n, XmlElement).GetAttribute("arrayType", nsEnc).StartsWith("xsd:string[") Then Return False
+                ' Mono's SoapFormatter declares the same string array as "SOAP-ENC:string[".
+                Dim typeTableau As String = CType(n, XmlElement).GetAttribute("arrayType", nsEnc)
+                If Not typeTableau.StartsWith("xsd:string[") AndAlso Not typeTableau.StartsWith("SOAP-ENC:string[") Then Return False
                 For Each item As XmlNode In n.ChildNodes
                     If item.NodeType <> XmlNodeType.Element Then Continue For
                     Dim typeItem As String = CType(item, XmlElement).GetAttribute("type", nsXsi)

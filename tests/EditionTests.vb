@@ -1,0 +1,172 @@
+Public Class EditionTests
+
+    Private Shared Function Trois() As String
+        Return Srt("1000 --> 2000|Un", "3000 --> 4000|Deux", "5000 --> 6000|Trois")
+    End Function
+
+    <Fact>
+    Public Sub Annuler_et_retablir_parcourent_les_modifications()
+        Charge(Trois())
+        Selectionne(New Point(TEXTE, 1))
+        Clique(F.CTM_pb_del_comble)
+        Assert.Equal("Trois", Cellule(1, TEXTE))
+        Clique(F.MN_undo)
+        Assert.Equal("Deux", Cellule(1, TEXTE))
+        Clique(F.MN_redo)
+        Assert.Equal("Trois", Cellule(1, TEXTE))
+        Programme.Ui(Sub() F.BT_undo.PerformClick())
+        Assert.Equal("Deux", Cellule(1, TEXTE))
+        Programme.Ui(Sub() F.BT_redo.PerformClick())
+        Assert.Equal("Trois", Cellule(1, TEXTE))
+    End Sub
+
+    <Fact>
+    Public Sub Une_modification_apres_annulation_efface_ce_qui_pouvait_etre_retabli_et_la_pile_reste_bornee()
+        Charge(Trois())
+        Selectionne(New Point(TEXTE, 0))
+        Clique(F.CTM_pb_del_comble)
+        Clique(F.MN_undo)
+        Clique(F.MN_entendants3)
+        Selectionne(New Point(TEXTE, 2))
+        Clique(F.CTM_pb_del_comble)
+        Clique(F.MN_undo)
+        Clique(F.MN_redo)
+        Clique(F.MN_redo)
+        Assert.Equal("Un", Cellule(0, TEXTE))
+        Assert.Equal("-", Cellule(2, 0))
+        For i As Integer = 1 To 25
+            Clique(F.MN_insertNumLi)
+        Next
+        Assert.Equal(20, Programme.Ui(Function() CType(Programme.Champ("undo"), IList).Count))
+    End Sub
+
+    <Fact>
+    Public Sub Les_lignes_trop_longues_sont_marquees_puis_demarquees()
+        Dim trenteHuit As String = New String("a"c, 38)
+        Charge(Srt("1000 --> 2000|" & trenteHuit, "3000 --> 4000|" & New String("b"c, 39) & "|" & New String("c"c, 39), "5000 --> 6000|<i>" & New String("d"c, 37) & ".</i>"),
+               Srt("1000 --> 2000|court", "3000 --> 4000|" & New String("e"c, 41) & "|x"))
+        Clique(F.MN_longueurLigne)
+        Dim marque As Color = Programme.Ui(Function() F.coul_nbCarac)
+        Assert.True(Programme.Ui(Function() F.MN_longueurLigne.Checked))
+        Assert.Equal({marque, Color.Empty, Color.Empty}, {Couleur(0, TEXTE), Couleur(1, TEXTE), Couleur(2, TEXTE)})
+        Assert.Equal({Color.Empty, marque}, {Couleur(0, REF), Couleur(1, REF)})
+        Clique(F.MN_longueurLigne)
+        Assert.Equal(Color.Empty, Couleur(0, TEXTE))
+        Assert.Equal(Color.Empty, Couleur(1, REF))
+    End Sub
+
+    <Fact>
+    Public Sub Vous_et_tu_sont_colores_chacun_de_sa_couleur()
+        Charge(Srt("1000 --> 2000|Vous venez ?", "3000 --> 4000|Tu viens ?", "5000 --> 6000|Tu sais,|vous aussi.", "7000 --> 8000|Tout un turc."))
+        Clique(F.MN_VousTu)
+        Assert.Equal(Programme.Ui(Function() {F.coul_vous, F.coul_tu, F.coul_tvous, Color.Empty}),
+                     {Couleur(0, TEXTE), Couleur(1, TEXTE), Couleur(2, TEXTE), Couleur(3, TEXTE)})
+        Clique(F.MN_VousTu)
+        Assert.Equal(Color.Empty, Couleur(2, TEXTE))
+    End Sub
+
+    <Fact>
+    Public Sub Ajouter_une_duree_decale_les_sous_titres_a_resynchroniser()
+        Charge(Trois(), Srt("1000 --> 2000|One"))
+        Programme.AvecDialogue(Sub() F.MN_ajout_duree.PerformClick(),
+                               Sub(d)
+                                   Resynchro.My.MyProject.Forms.offset.NUD_offset.Value = -500
+                                   Resynchro.My.MyProject.Forms.offset.BT_ok.PerformClick()
+                               End Sub)
+        Assert.Equal({"500", "00:00:00.500", "5500", "1000"}, {Cellule(0, START), Cellule(0, DEBUT), Cellule(2, STOPS), Cellule(0, REF_START)})
+        Clique(F.MN_undo)
+        Assert.Equal("1000", Cellule(0, START))
+    End Sub
+
+    <Fact>
+    Public Sub Le_changement_de_frequence_convertit_les_colonnes_cochees()
+        Charge(Trois(), Srt("1000 --> 2000|One"))
+        Programme.AvecDialogue(Sub() F.MN_framerate.PerformClick(),
+                               Sub(d)
+                                   With Resynchro.My.MyProject.Forms.framerate
+                                       .CB_fa.Text = "25"
+                                       .CB_fv.Text = "23.976"
+                                       .ChB_resync.Checked = True
+                                       .ChB_ref.Checked = False
+                                       .BT_ok.PerformClick()
+                                   End With
+                               End Sub)
+        Assert.Equal({"1043", "00:00:01.043", "6256", "1000"}, {Cellule(0, START), Cellule(0, DEBUT), Cellule(2, STOPS), Cellule(0, REF_START)})
+    End Sub
+
+    <Fact>
+    Public Sub Les_chevauchements_sont_coupes_en_leur_milieu()
+        Charge(Srt("1000 --> 5000|Un", "4899 --> 6000|Deux", "6000 --> 7000|Trois"))
+        Programme.AvecDialogue(Sub() F.MN_chevauchement.PerformClick(), Sub(d) d.Close())
+        Assert.Equal({"4950", "4950", "6000", "6000"}, {Cellule(0, STOPS), Cellule(1, START), Cellule(1, STOPS), Cellule(2, START)})
+    End Sub
+
+    <Fact>
+    Public Sub Aligner_la_selection_recale_le_texte_sur_la_reference()
+        Charge(Trois(), Srt("1200 --> 2100|One", "3300 --> 4000|Two"))
+        Selectionne(New Point(TEXTE, 1), New Point(REF, 1))
+        Clique(F.CTM_pb_aligne_sel)
+        Assert.Equal({"1000", "3300", "4300", "5000"}, {Cellule(0, START), Cellule(1, START), Cellule(1, STOPS), Cellule(2, START)})
+    End Sub
+
+    <Fact>
+    Public Sub Les_textes_pour_malentendants_sont_retires_une_etape_a_la_fois()
+        Charge(Srt("1000 --> 2000|[Porte]|- JOHN : Bonjour (rires)", "3000 --> 4000|Il est 10:30 -- non.|{Note} <b>Oui</b>"))
+        Clique(F.MN_entendants1_01)
+        Assert.Equal("- JOHN : Bonjour (rires)", Cellule(0, TEXTE))
+        Clique(F.MN_entendants1_02)
+        Clique(F.MN_entendants1_03)
+        Clique(F.MN_entendants1_04)
+        Assert.Equal("Il est 10:30 -- non.|Oui", Cellule(1, TEXTE))
+        Clique(F.MN_entendants2)
+        Clique(F.MN_entendants3)
+        Assert.Equal({"- Bonjour", "Il est 10:30 ... non.|Oui"}, {Cellule(0, TEXTE), Cellule(1, TEXTE)})
+        Clique(F.MN_undo)
+        Assert.Equal("Il est 10:30 -- non.|Oui", Cellule(1, TEXTE))
+    End Sub
+
+    <Fact>
+    Public Sub Le_codage_coche_est_celui_du_fichier_sauvegarde()
+        Charge(Trois())
+        Clique(F.MN_codage_unicode)
+        Assert.Equal({False, True}, Programme.Ui(Function() {F.MN_codage_UTF8.Checked, F.MN_codage_unicode.Checked}))
+        Dim sauve As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".srt")
+        Programme.AvecDialogue(Sub() F.MN_sauve_fichier.PerformClick(), Programme.Fichier(sauve))
+        Dim octets As Byte() = File.ReadAllBytes(sauve)
+        Assert.Equal({&HFF, &HFE}, {octets(0), octets(1)})
+        Assert.Contains("00:00:03,000 --> 00:00:04,000" & Environment.NewLine & "Deux", Text.Encoding.Unicode.GetString(octets))
+        Clique(F.MN_codage_UTF8)
+    End Sub
+
+    <Fact>
+    Public Sub Un_projet_sauvegarde_se_recharge_a_l_identique()
+        Charge(Trois(), Srt("1000 --> 2000|<i>One</i>|two", "3000 --> 4000|Three", "5000 --> 6000|Four", "7000 --> 8000|Five"))
+        Dim nom As String = "Essai" & Guid.NewGuid().ToString("N")
+        Programme.AvecDialogue(Sub() F.MN_sauve_projet.PerformClick(),
+                               Sub(d)
+                                   Resynchro.My.MyProject.Forms.NouveauProjet.TB_nom.Text = nom
+                                   Resynchro.My.MyProject.Forms.NouveauProjet.BT_ok.PerformClick()
+                               End Sub)
+        Dim avant = Grille()
+        Nouveau()
+        Assert.Equal(0, Programme.Ui(Function() F.DGV_textes.Rows.Count))
+        Programme.AvecDialogue(Sub() F.MN_charge_projet.PerformClick(), Programme.Fichier(Resynchro.Module1.rep_application & "/Projets/" & nom & ".xml"))
+        Assert.Equal(avant, Grille())
+        Assert.Equal("Resynchro : " & nom, Programme.Ui(Function() F.Text))
+    End Sub
+
+    Private Shared Function Grille() As String()
+        Return Programme.Ui(Function() F.DGV_textes.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value))).ToArray())
+    End Function
+
+    <Fact>
+    Public Sub Le_journal_prend_la_place_des_raccourcis_et_s_efface()
+        Clique(F.MN_cf_infos)
+        Assert.Equal({True, True, False}, Programme.Ui(Function() {F.TB_log.Visible, F.BT_clear.Visible, F.TB_raccourcis.Visible}))
+        Programme.Ui(Sub() F.BT_clear.PerformClick())
+        Assert.Equal("", Programme.Ui(Function() F.TB_log.Text))
+        Clique(F.MN_cf_infos)
+        Assert.Equal({False, True}, Programme.Ui(Function() {F.TB_log.Visible, F.TB_raccourcis.Visible}))
+    End Sub
+
+End Class
