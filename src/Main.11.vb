@@ -259,8 +259,12 @@ Partial Public Class Main
             dessin_globale()
             DrawAudio()
             traduction = True
-            SetForegroundWindow(Me.Handle)
-            SetActiveWindow(Me.Handle)
+            Try
+                SetForegroundWindow(Me.Handle)
+                SetActiveWindow(Me.Handle)
+            Catch ex As Exception
+                ' Without user32 (Mono) the window stays where it is.
+            End Try
 
         ElseIf type_traduction = 3 Then
             ' decoupe
@@ -488,8 +492,12 @@ Partial Public Class Main
                     dessin_globale()
                 Next
                 DrawAudio()
-                SetForegroundWindow(Me.Handle)
-                SetActiveWindow(Me.Handle)
+                Try
+                    SetForegroundWindow(Me.Handle)
+                    SetActiveWindow(Me.Handle)
+                Catch ex As Exception
+                    ' Without user32 (Mono) the window stays where it is.
+                End Try
             Else
                 TB_log.AppendText("Erreur: différence de nombre entre les sous-titres sélectionnés et le découpage de la traduction" & vbCrLf)
             End If

@@ -485,7 +485,11 @@ Partial Public Class Main
     Private Sub Timer_pp_Tick(sender As Object, e As System.EventArgs) Handles Timer_pp.Tick
         If MN_cf_fenetreFree.Checked Then
             Dim R As New Rectangle(0, 0, 100, 100)
-            GetWindowRect(mprocess.MainWindowHandle, R)
+            Try
+                GetWindowRect(mprocess.MainWindowHandle, R)
+            Catch ex As Exception
+                ' Without user32 (Mono) R keeps its sentinel value.
+            End Try
             ' R starts at a sentinel value, so an unchanged R means no rectangle was obtained and
             ' nothing is saved.
             If R <> New Rectangle(0, 0, 100, 100) Then

@@ -32,7 +32,7 @@ Partial Public Class Main
             End If
         Next
         For pt = 0 To fichiersane.Count - 1
-            If Path.GetDirectoryName(fichiersane(pt)) = rep_application & "\Projets" Then
+            If Path.GetDirectoryName(fichiersane(pt)) = Path.Combine(rep_application, "Projets") Then
                 File.Delete(fichiersane(pt))
             End If
         Next
@@ -398,10 +398,19 @@ Partial Public Class Main
                         System.Windows.Forms.Keys.VolumeDown, System.Windows.Forms.Keys.VolumeUp
                     ' These keys are not suppressed. The player window is brought to the front so
                     ' that it receives them.
-                    If LectureVideo Then Module1.SetForegroundWindow(mprocess.MainWindowHandle) : Module1.SetActiveWindow(mprocess.MainWindowHandle)
+                    Try
+                        If LectureVideo Then Module1.SetForegroundWindow(mprocess.MainWindowHandle) : Module1.SetActiveWindow(mprocess.MainWindowHandle)
+                    Catch ex As Exception
+                        ' Without user32 (Mono) the player is not brought to the front.
+                    End Try
                 Case System.Windows.Forms.Keys.T
                     If LectureVideo Then
-                        Module1.SetForegroundWindow(Me.Handle) : Module1.SetActiveWindow(Me.Handle) : e.SuppressKeyPress = True : If MN_cf_videoSub_ref.Checked Then MN_cf_videoSub_ref_Click(MN_cf_videoSub_sync, Nothing) Else MN_cf_videoSub_ref_Click(MN_cf_videoSub_ref, Nothing)
+                        Try
+                            Module1.SetForegroundWindow(Me.Handle) : Module1.SetActiveWindow(Me.Handle)
+                        Catch ex As Exception
+                            ' Without user32 (Mono) the switch of subtitle goes on without it.
+                        End Try
+                        e.SuppressKeyPress = True : If MN_cf_videoSub_ref.Checked Then MN_cf_videoSub_ref_Click(MN_cf_videoSub_sync, Nothing) Else MN_cf_videoSub_ref_Click(MN_cf_videoSub_ref, Nothing)
                         ' The hook is removed before the process is killed, and a new hook is
                         ' installed after play_video. If installing fails, the error is ignored
                         ' and no hook is active.

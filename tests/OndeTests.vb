@@ -3,15 +3,11 @@ Imports System.Reflection
 Public Class OndeTests
 
     ''' <summary>
-    ''' A 4 s video with a 440 Hz sound, made with ffmpeg, its sound extracted by the program.
+    ''' The sound of Video(), extracted by the program.
     ''' </summary>
     Private Shared Sub ExtraitLeSon()
-        Dim video As String = Path.Combine(Path.GetTempPath(), "resynchro-essai.mp4")
-        If Not File.Exists(video) Then
-            Process.Start("ffmpeg", "-y -loglevel error -f lavfi -i testsrc=size=320x240:rate=25 -f lavfi -i sine=frequency=440 -t 4 -pix_fmt yuv420p -shortest " & video).WaitForExit()
-        End If
         Charge(Srt("1000 --> 2000|Un"))
-        Programme.AvecDialogue(Sub() F.MN_extract_wav.PerformClick(), Programme.Fichier(video))
+        Programme.AvecDialogue(Sub() F.MN_extract_wav.PerformClick(), Programme.Fichier(Video()))
         Programme.Attend(Function() Programme.Champ("wavefile") IsNot Nothing AndAlso Not F.PB_extraction.Visible)
         Programme.Ui(Sub() F.ChB_MontreOndes.Checked = True)
     End Sub
@@ -26,11 +22,12 @@ Public Class OndeTests
         Assert.Equal({1, 22050, 44100, 2, 16}, {CInt(Programme.Champ("channels")), CInt(Programme.Champ("samplerate")), Resynchro.Module1.fmtAvgBPS, CInt(Programme.Champ("fmtblockalign")), CInt(Programme.Champ("bitdepth"))})
         Assert.InRange(Resynchro.Module1.DataSize, 4 * 44100 - 2000, 4 * 44100 + 2000)
         Assert.Equal(CInt(Programme.Champ("debutDatas")), Array.IndexOf(File.ReadAllBytes(Resynchro.Module1.nomFile), CByte(AscW("d"c)), 36) + 8)
-        Dim vert As Integer = Programme.Ui(Function()
-                                               Dim image As Bitmap = CType(F.PB_Draw.Image, Bitmap)
-                                               Return Enumerable.Range(0, 60).Count(Function(x) image.GetPixel(x, image.Height \ 2 - 10).G > 150)
-                                           End Function)
-        Assert.True(vert > 50)
+        ' One second of sound, one of silence: green above the middle line at 0.5 s, none at 1.5 s.
+        Dim vert = Programme.Ui(Function()
+                                    Dim image As Bitmap = CType(F.PB_Draw.Image, Bitmap)
+                                    Return {500, 1500}.Select(Function(ms) image.GetPixel(CInt(ms * image.Width / 60000), image.Height \ 2 - 10).G > 150).ToArray()
+                                End Function)
+        Assert.Equal({True, False}, vert)
     End Sub
 
     <Fact>

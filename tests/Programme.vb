@@ -132,6 +132,17 @@ Public Module Utilisateur
         Return New TimeSpan(0, 0, 0, 0, ms).ToString("hh\:mm\:ss\,fff")
     End Function
 
+    ''' <summary>
+    ''' A 4 s video made with ffmpeg: its sound is one second of 440 Hz, one of silence, and again.
+    ''' </summary>
+    Public Function Video() As String
+        Dim chemin As String = Path.Combine(Path.GetTempPath(), "resynchro-essai.mp4")
+        If Not File.Exists(chemin) Then
+            Process.Start("ffmpeg", "-y -loglevel error -f lavfi -i testsrc=size=320x240:rate=25 -f lavfi -i aevalsrc=0.2*sin(2*PI*440*t)*ceil(sin(PI*t)) -t 4 -pix_fmt yuv420p -shortest " & chemin).WaitForExit()
+        End If
+        Return chemin
+    End Function
+
     Public Sub Nouveau()
         Programme.AvecDialogue(Sub() F.MN_new.PerformClick(), Sub(d) Programme.Tous(d).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Yes").PerformClick())
     End Sub
