@@ -201,14 +201,14 @@ Module Module1
     Public ShortCut02() As Object = New Object(11) {}
 
     ''' <summary>
-    ''' The language file is read from "&lt;rep_application&gt;\language\&lt;langue&gt;.ini", and
+    ''' The language file is read from "&lt;rep_application&gt;\Language\&lt;langue&gt;.ini", and
     ''' its texts are pushed to every window. If the file does not exist, nothing changes and the
     ''' built-in texts stay. rep_application should be set first; while it is empty, the path starts
     ''' at the root of the current drive.
     ''' </summary>
     Public Sub init_langage(langue As String)
         Dim texte As String
-        Dim fileLang As String = rep_application & "\language\" & langue & ".ini"
+        Dim fileLang As String = rep_application & "\Language\" & langue & ".ini"
 
         If File.Exists(fileLang) Then
             ' ReadAllLines detects a byte-order mark and otherwise reads the file as UTF-8.
