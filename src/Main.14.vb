@@ -11,7 +11,6 @@ Partial Public Class Main
     Public Delegate Sub Daffiche_mess(ByVal message As String)
     Public Delegate Sub DLance_timer_clipboard()
 
-
     ' -------------------- annuler / rétablir --------------------
 
     ''' <summary>
@@ -67,8 +66,8 @@ Partial Public Class Main
         Dim lignes As String() = texte.Split("|"c)
         Dim limite As Integer = If(lignes.Length = 1, 37, 40)
         For Each l As String In lignes
-            Dim tx As String = System.Text.RegularExpressions.Regex.Replace(l.TrimStart("-"c), "</?i>|\{\\an[1-9]\}", "")
-            If ponctuation Then tx = System.Text.RegularExpressions.Regex.Replace(tx, "[,.;!?:]", "")
+            Dim tx As String = Regex.Replace(l.TrimStart("-"c), "</?i>|\{\\an[1-9]\}", "")
+            If ponctuation Then tx = Regex.Replace(tx, "[,.;!?:]", "")
             If tx.Length > limite Then Return True
         Next
         Return False
@@ -94,8 +93,8 @@ Partial Public Class Main
             If coul = coul_vous Or coul = coul_tu Or coul = coul_tvous Then cellule.Style.BackColor = Color.Empty
             If MN_VousTu.Checked Then
                 Dim texte As String = CStr(cellule.Value)
-                Dim vous As Boolean = System.Text.RegularExpressions.Regex.IsMatch(texte, "\bvous\b", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
-                Dim tu As Boolean = System.Text.RegularExpressions.Regex.IsMatch(texte, "\btu\b", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+                Dim vous As Boolean = Regex.IsMatch(texte, "\bvous\b", RegexOptions.IgnoreCase)
+                Dim tu As Boolean = Regex.IsMatch(texte, "\btu\b", RegexOptions.IgnoreCase)
                 If vous And tu Then
                     cellule.Style.BackColor = coul_tvous
                 ElseIf vous Then
@@ -162,14 +161,14 @@ Partial Public Class Main
 
     Private Sub MN_entendants1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MN_entendants1_01.Click, MN_entendants1_02.Click, MN_entendants1_03.Click, MN_entendants1_04.Click
         ' The item's text gives the two marks, as in "[ ]".
-        Dim ouvre As String = System.Text.RegularExpressions.Regex.Escape(sender.Text.Substring(0, 1))
-        Dim ferme As String = System.Text.RegularExpressions.Regex.Escape(sender.Text.Substring(2, 1))
-        modifie_textes(Function(t) System.Text.RegularExpressions.Regex.Replace(t, ouvre & "[^" & ferme & "]*" & ferme, ""))
+        Dim ouvre As String = Regex.Escape(sender.Text.Substring(0, 1))
+        Dim ferme As String = Regex.Escape(sender.Text.Substring(2, 1))
+        modifie_textes(Function(t) Regex.Replace(t, ouvre & "[^" & ferme & "]*" & ferme, ""))
     End Sub
 
     Private Sub MN_entendants2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MN_entendants2.Click
         ' "- JOHN : Bonjour" keeps "- Bonjour"; a time such as "10:30" is left alone.
-        modifie_textes(Function(t) System.Text.RegularExpressions.Regex.Replace(t, "^(\s*-\s*)?[^:]+:(?!\d)\s*", "$1"))
+        modifie_textes(Function(t) Regex.Replace(t, "^(\s*-\s*)?[^:]+:(?!\d)\s*", "$1"))
     End Sub
 
     Private Sub MN_entendants3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MN_entendants3.Click

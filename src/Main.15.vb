@@ -143,7 +143,8 @@ Partial Public Class Main
 
     Private Sub NUD_zoom_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_zoom.ValueChanged
         zoomV = NUD_zoom.Value
-        NUD_moyenne_ValueChanged(sender, e)
+        DrawAudio()
+        PB_Draw.Refresh()
     End Sub
 
     Private Sub NUD_moyenne_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
