@@ -74,7 +74,10 @@ Partial Public Class Main
         Try
             handle_pp = GetForegroundWindow()
         Catch ex As Exception
-            ' Without user32 (Mono) the hook sees only this program's own keys, which stay held back.
+            ' Without user32 (Mono) the hook sees only this program's keys: they pass while another of
+            ' its windows, a dialog say, is the active one.
+            laissePasser = Form.ActiveForm IsNot Nothing AndAlso Form.ActiveForm IsNot Me
+            Label_hook.Visible = Not laissePasser
             Exit Sub
         End Try
         GetWindowThreadProcessId(handle_pp, id)

@@ -23,6 +23,8 @@ Public NotInheritable Class Programme
     Private Shared Function Demarre() As Resynchro.Main
         Dim pret As New ManualResetEvent(False)
         Dim fenetre As Resynchro.Main = Nothing
+        ' The start must write the configuration itself.
+        File.Delete(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Datas", "ConfigResynchro.xml"))
         Dim ui As New Thread(Sub()
                                  fenetre = Resynchro.My.MyProject.Forms.Main
                                  AddHandler fenetre.Shown, Sub() pret.Set()
