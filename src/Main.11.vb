@@ -259,12 +259,7 @@ Partial Public Class Main
             dessin_globale()
             DrawAudio()
             traduction = True
-            Try
-                SetForegroundWindow(Me.Handle)
-                SetActiveWindow(Me.Handle)
-            Catch ex As Exception
-                ' Without user32 (Mono) the window stays where it is.
-            End Try
+            premier_plan()
 
         ElseIf type_traduction = 3 Then
             ' decoupe
@@ -492,12 +487,7 @@ Partial Public Class Main
                     dessin_globale()
                 Next
                 DrawAudio()
-                Try
-                    SetForegroundWindow(Me.Handle)
-                    SetActiveWindow(Me.Handle)
-                Catch ex As Exception
-                    ' Without user32 (Mono) the window stays where it is.
-                End Try
+                premier_plan()
             Else
                 TB_log.AppendText("Erreur: différence de nombre entre les sous-titres sélectionnés et le découpage de la traduction" & vbCrLf)
             End If

@@ -1,6 +1,18 @@
 Partial Public Class Main
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' Brings this window to the front; without user32 (Mono) it stays where it is and the work
+    ''' goes on.
+    ''' </summary>
+    Private Sub premier_plan()
+        Try
+            SetForegroundWindow(Me.Handle)
+            SetActiveWindow(Me.Handle)
+        Catch ex As Exception
+        End Try
+    End Sub
+
     ' -------------------- vidéo --------------------
 
     Private Sub BT_playVideo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_playVideo.Click

@@ -405,11 +405,7 @@ Partial Public Class Main
                     End Try
                 Case System.Windows.Forms.Keys.T
                     If LectureVideo Then
-                        Try
-                            Module1.SetForegroundWindow(Me.Handle) : Module1.SetActiveWindow(Me.Handle)
-                        Catch ex As Exception
-                            ' Without user32 (Mono) the switch of subtitle goes on without it.
-                        End Try
+                        premier_plan()
                         e.SuppressKeyPress = True : If MN_cf_videoSub_ref.Checked Then MN_cf_videoSub_ref_Click(MN_cf_videoSub_sync, Nothing) Else MN_cf_videoSub_ref_Click(MN_cf_videoSub_ref, Nothing)
                         ' The hook is removed before the process is killed, and a new hook is
                         ' installed after play_video. If installing fails, the error is ignored
