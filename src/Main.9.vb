@@ -8,7 +8,18 @@ Imports WindowsHookLib
 Partial Public Class Main
     Inherits System.Windows.Forms.Form
 
+    Private derniereTouche As KeyEventArgs
+
+    ''' <summary>
+    ''' Under Mono the grid opens its current cell when a key is released: the release of a key that
+    ''' Main_KeyDown held back is held back too, as on Windows where the grid never sees it.
+    ''' </summary>
+    Private Sub Main_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
+        e.Handled = derniereTouche IsNot Nothing AndAlso derniereTouche.SuppressKeyPress
+    End Sub
+
     Private Sub Main_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        derniereTouche = e
         ' Set while envoi_enrichissement is sending keystrokes.
         If inhibKB Then Exit Sub
         Select Case e.KeyCode
