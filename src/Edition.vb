@@ -106,7 +106,9 @@ Public Class Edition
             Dim strT As String = TB_texte.Text.Replace(vbCrLf, "|")
             ' Only a real change writes the text, records an undo step and redraws.
             If Main.DGV_textes.Rows(nl).Cells(Main.Col_texte.Name).Value <> strT Then
+                Main.inhib_cellValueChange = True
                 Main.DGV_textes.Rows(nl).Cells(Main.Col_texte.Name).Value = strT
+                Main.inhib_cellValueChange = False
 
                 ' longueur de ligne
                 If Main.MN_longueurLigne.Checked Then

@@ -516,6 +516,7 @@ endproc:
 		End If
 
 		' Errors while copying cells are ignored, which can leave the grid partly restored.
+		inhib_cellValueChange = True
 		Try
 			For i As Integer = 0 To tableau_temp.GetLength(0) - 1
 				For w As Integer = 0 To tableau_temp.GetLength(1) - 1
@@ -524,6 +525,7 @@ endproc:
 			Next
 		Catch ex As Exception
 		End Try
+		inhib_cellValueChange = False
 		If selected_cells.Count > 0 Then
 			For i As Integer = 0 To selected_cells.Count - 1
 				List_temp = selected_cells

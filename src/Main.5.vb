@@ -174,6 +174,8 @@ Partial Public Class Main
                         End Try
                     Next
                 End If
+                ' Under Mono a cell's Selected raises no SelectionChanged.
+                DGV_textes_SelectionChanged(Nothing, Nothing)
             Else
 
                 oldpoint = New Point(e.X, e.Y)
@@ -394,6 +396,7 @@ Partial Public Class Main
 
                     Next
                     oldpoint = mpoint
+                    DGV_textes_SelectionChanged(Nothing, Nothing)
                 ElseIf e.Y >= zmaxTxt Then
                     For i = 0 To txt_ecr.Count - 1
                         Dim idx As Integer = txt_ecr.Item(i)
@@ -411,6 +414,7 @@ Partial Public Class Main
 
                     Next
                     oldpoint = mpoint
+                    DGV_textes_SelectionChanged(Nothing, Nothing)
                 Else
 
                     If Not MDown Then

@@ -148,6 +148,7 @@ Partial Public Class Main
         ' columns each, so grid row r comes from array row r + 1.
         Dim nblignes As Integer = tableau.GetLength(0) - 1
         DGV_textes.Rows.Clear()
+        inhib_cellValueChange = True
         For r As Integer = 0 To nblignes - 1
             DGV_textes.Rows.Add()
             For c As Integer = 0 To nbcol - 1
@@ -155,6 +156,7 @@ Partial Public Class Main
                 DGV_textes.Rows(r).Cells(c).Value = tableau(r + 1, c)
             Next
         Next
+        inhib_cellValueChange = False
 
         ' Metadata layout: 0 is the file to resync, 1 the reference, 2 the video, 3 and 4 the text
         ' and reference durations in ms, 5 the save name, 6 the blanks.
@@ -405,7 +407,9 @@ Partial Public Class Main
 
             enc = determine_type_codage(OFD.FileName)
             Dim sr As New System.IO.StreamReader(nom_resync, enc)
+            inhib_cellValueChange = True
             analyse_fichier(sr, True)
+            inhib_cellValueChange = False
             sr.Close()
             dessin_redraw = True
             file_txt_ok = True

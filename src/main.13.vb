@@ -85,7 +85,7 @@ Partial Public Class Main
         Call DrawAudio()
     End Sub
 
-    Private Sub DGV_textes_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DGV_textes_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGV_textes.CellValueChanged
 
         If e.ColumnIndex <> Col_texte.Index Then Exit Sub
         If inhib_cellValueChange Then Exit Sub
@@ -100,6 +100,26 @@ Partial Public Class Main
         dessin_globale()
         DrawAudio()
 
+    End Sub
+
+    ''' <summary>
+    ''' The panel shows the selected subtitles, its context menu offers what fits them, and the
+    ''' edit window takes the first selected subtitle to resynchronise.
+    ''' </summary>
+    Private Sub DGV_textes_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DGV_textes.SelectionChanged
+        If inhib_selChange Then Exit Sub
+        dessin_globale()
+        DrawAudio()
+        PB_Draw.Refresh()
+        positionne_flags_CTM_pb_et_raccourcis_clavier()
+        For Each cellule As DataGridViewCell In DGV_textes.SelectedCells
+            If cellule.ColumnIndex = Col_texte.Index Then
+                Edition.TB_buffer.Tag = cellule.RowIndex
+                Edition.TB_duree.Text = (Val(DGV_textes.Rows(cellule.RowIndex).Cells(Col_txt_stop.Name).Value) - Val(DGV_textes.Rows(cellule.RowIndex).Cells(Col_txt_start.Name).Value)).ToString
+                Edition.TB_buffer.Text = cellule.Value
+                Exit For
+            End If
+        Next
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -12,10 +12,6 @@ Public Class OndeTests
         Programme.Ui(Sub() F.ChB_MontreOndes.Checked = True)
     End Sub
 
-    Private Shared Sub Souris(evenement As String, bouton As MouseButtons, x As Integer)
-        Programme.Ui(Sub() GetType(Resynchro.Main).GetMethod("PB_Draw_" & evenement, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {F.PB_Draw, New MouseEventArgs(bouton, 1, x, F.PB_Draw.Height \ 2, 0)}))
-    End Sub
-
     <Fact>
     Public Sub Le_son_extrait_de_la_video_est_lu_et_dessine()
         ExtraitLeSon()

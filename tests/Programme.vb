@@ -172,6 +172,13 @@ Public Module Utilisateur
                      End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A mouse event on the panel at x, and at y or else half its height.
+    ''' </summary>
+    Public Sub Souris(evenement As String, bouton As MouseButtons, x As Integer, Optional y As Integer = -1)
+        Programme.Ui(Sub() GetType(Resynchro.Main).GetMethod("PB_Draw_" & evenement, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F, {F.PB_Draw, New MouseEventArgs(bouton, 1, x, If(y < 0, F.PB_Draw.Height \ 2, y), 0)}))
+    End Sub
+
     Public Sub Clique(item As ToolStripItem)
         Programme.Ui(Sub() item.PerformClick())
     End Sub
