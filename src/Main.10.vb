@@ -142,7 +142,7 @@ note2:
 		End If
 
 		memorise_undo()
-		dessin_locale()
+		dessin_globale()
 
 		DrawAudio()
 		inhib_cellValueChange = False
@@ -509,7 +509,7 @@ endproc:
 		Else
 			If DGV_textes.Rows.Count > tableau_temp.GetLength(0) Then
 				' Removes rows from the end so the remaining indices stay valid.
-				For i As Integer = DGV_textes.Rows.Count - 1 To tableau_temp.GetLength(0) - 1 Step -1
+				For i As Integer = DGV_textes.Rows.Count - 1 To tableau_temp.GetLength(0) Step -1
 					DGV_textes.Rows.RemoveAt(i)
 				Next
 			End If

@@ -432,9 +432,6 @@ sortie:
             ponctuation = Configuration.ChB_ponctuation.Checked
             masque = Configuration.TB_masque.Text
 
-            ' Settings are saved before the display is recomputed with them.
-            sauve_valeurs()
-
             ' Too-long lines are recomputed for both False and True, and redrawn, only while that
             ' display is turned on.
             If MN_longueurLigne.Checked Then
@@ -465,6 +462,9 @@ sortie:
                 DureeMinBlanc = tempo
                 dresse_table_des_blancs()
             End If
+
+            ' Settings are saved once the minimum silence has its new value too.
+            sauve_valeurs()
 
         End If
 

@@ -92,7 +92,7 @@ Partial Public Class Main
             Dim coul As Color = cellule.Style.BackColor
             If coul = coul_vous Or coul = coul_tu Or coul = coul_tvous Then cellule.Style.BackColor = Color.Empty
             If MN_VousTu.Checked Then
-                Dim texte As String = CStr(cellule.Value)
+                Dim texte As String = If(CStr(cellule.Value), "")
                 Dim vous As Boolean = Regex.IsMatch(texte, "\bvous\b", RegexOptions.IgnoreCase)
                 Dim tu As Boolean = Regex.IsMatch(texte, "\btu\b", RegexOptions.IgnoreCase)
                 If vous And tu Then
@@ -125,7 +125,7 @@ Partial Public Class Main
     ''' </summary>
     Private Sub MN_framerate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MN_framerate.Click
         If framerate.ShowDialog() <> DialogResult.OK Then Exit Sub
-        If Val(framerate.CB_fv.Text) <= 0 Then Exit Sub
+        If Val(framerate.CB_fv.Text) <= 0 Or Val(framerate.CB_fa.Text) <= 0 Then Exit Sub
         Dim rapport As Double = Val(framerate.CB_fa.Text) / Val(framerate.CB_fv.Text)
         Dim colonnes As New List(Of String())
         If framerate.ChB_resync.Checked Then colonnes.Add({Col_txt_start.Name, Col_debut.Name, Col_txt_stop.Name, Col_fin.Name})

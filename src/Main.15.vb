@@ -143,11 +143,13 @@ Partial Public Class Main
 
     Private Sub NUD_zoom_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_zoom.ValueChanged
         zoomV = NUD_zoom.Value
+        dessin_globale()
         DrawAudio()
         PB_Draw.Refresh()
     End Sub
 
     Private Sub NUD_moyenne_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        dessin_globale()
         DrawAudio()
         PB_Draw.Refresh()
     End Sub

@@ -90,7 +90,7 @@ Partial Public Class Main
                             toleranceDuree = array(f, 1)
                         Catch ex As Exception
                         End Try
-                    Case "ponctuation"
+                    Case "Ponctuation"
                         ponctuation = array(f, 1)
                     Case "masque"
                         masque = array(f, 1)

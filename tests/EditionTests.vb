@@ -57,12 +57,26 @@ Public Class EditionTests
 
     <Fact>
     Public Sub Vous_et_tu_sont_colores_chacun_de_sa_couleur()
-        Charge(Srt("1000 --> 2000|Vous venez ?", "3000 --> 4000|Tu viens ?", "5000 --> 6000|Tu sais,|vous aussi.", "7000 --> 8000|Tout un turc."))
+        ' The reference is longer: its last row has no text to resynchronise.
+        Charge(Srt("1000 --> 2000|Vous venez ?", "3000 --> 4000|Tu viens ?", "5000 --> 6000|Tu sais,|vous aussi.", "7000 --> 8000|Tout un turc."),
+               Srt("1000 --> 2000|a", "3000 --> 4000|b", "5000 --> 6000|c", "7000 --> 8000|d", "9000 --> 9500|Are you?"))
         Clique(F.MN_VousTu)
-        Assert.Equal(Programme.Ui(Function() {F.coul_vous, F.coul_tu, F.coul_tvous, Color.Empty}),
-                     {Couleur(0, TEXTE), Couleur(1, TEXTE), Couleur(2, TEXTE), Couleur(3, TEXTE)})
+        Assert.Equal(Programme.Ui(Function() {F.coul_vous, F.coul_tu, F.coul_tvous, Color.Empty, Color.Empty}),
+                     {Couleur(0, TEXTE), Couleur(1, TEXTE), Couleur(2, TEXTE), Couleur(3, TEXTE), Couleur(4, TEXTE)})
         Clique(F.MN_VousTu)
         Assert.Equal(Color.Empty, Couleur(2, TEXTE))
+    End Sub
+
+    <Fact>
+    Public Sub Annuler_une_reference_plus_longue_puis_reunir_les_deux_derniers_sous_titres()
+        Charge(Srt("1000 --> 2000|Un", "3000 --> 4000|Deux", "5000 --> 6000|Trois", "7000 --> 8000|Quatre", "9000 --> 10000|Cinq", "11000 --> 12000|Six"),
+               Srt("1000 --> 2000|1", "3000 --> 4000|2", "5000 --> 6000|3", "7000 --> 8000|4", "9000 --> 10000|5", "11000 --> 12000|6", "13000 --> 14000|7"))
+        Clique(F.MN_undo)
+        Assert.Equal({"6", "Six", ""}, {Programme.Ui(Function() F.DGV_textes.Rows.Count).ToString, Cellule(5, TEXTE), Cellule(5, REF) & ""})
+        Selectionne(New Point(TEXTE, 4), New Point(TEXTE, 5))
+        Clique(F.CTM_pb_deux_en_un)
+        Assert.Equal({"Cinq|Six", "12000"}, {Cellule(4, TEXTE), Cellule(4, STOPS)})
+        Assert.Equal(5, Programme.Ui(Function() F.DGV_textes.Rows.Cast(Of DataGridViewRow).Count(Function(r) CStr(r.Cells(TEXTE).Value) <> "")))
     End Sub
 
     <Fact>
@@ -158,6 +172,32 @@ Public Class EditionTests
     Private Shared Function Grille() As String()
         Return Programme.Ui(Function() F.DGV_textes.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value))).ToArray())
     End Function
+
+    <Fact>
+    Public Sub Les_preferences_se_retrouvent_au_demarrage_suivant()
+        Dim avant As Object() = {Resynchro.Module1.ponctuation, CInt(Val(Resynchro.Module1.DureeMinBlanc) / 44.1)}
+        Dim preferences = Sub(ponctuation As Boolean, blanc As Integer)
+                              Programme.AvecDialogue(Sub() F.MN_cf_confVal.PerformClick(),
+                                                     Sub(d)
+                                                         With Resynchro.My.MyProject.Forms.Configuration
+                                                             .ChB_ponctuation.Checked = ponctuation
+                                                             .MTB_Blancs.Text = blanc.ToString
+                                                             .BT_ok.PerformClick()
+                                                         End With
+                                                     End Sub)
+                          End Sub
+        Try
+            preferences(Not avant(0), avant(1) + 100)
+            ' What the next start reads back.
+            Resynchro.Module1.ponctuation = avant(0)
+            Resynchro.Module1.DureeMinBlanc = 0
+            Programme.Ui(Sub() GetType(Resynchro.Main).GetMethod("charge_valeurs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F, Nothing))
+            Assert.Equal(Not avant(0), Resynchro.Module1.ponctuation)
+            Assert.Equal(CInt((avant(1) + 100) * 44.1), CInt(Resynchro.Module1.DureeMinBlanc))
+        Finally
+            preferences(avant(0), avant(1))
+        End Try
+    End Sub
 
     <Fact>
     Public Sub Le_journal_prend_la_place_des_raccourcis_et_s_efface()
