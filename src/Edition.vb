@@ -28,7 +28,7 @@ Public Class Edition
     Private Sub calcul_temp_texte(ByRef lgTot As Integer)
         ' On empty text the grid keeps its previous rows and lgTot stays 0.
         If TB_texte.Text <> "" Then
-            Dim t As String() = Split(TB_texte.Text, vbCrLf)
+            Dim t As String() = Split(TB_texte.Text.Replace(vbCrLf, vbLf), vbLf)
             Dim lg As Integer = 0
             DGV_longueur.Rows.Clear()
             lgTot = 0
@@ -103,7 +103,7 @@ Public Class Edition
         ' Tag holds the row index in the main grid; without it nothing is saved.
         If TB_buffer.Tag IsNot Nothing Then
             Dim nl As Integer = TB_buffer.Tag
-            Dim strT As String = TB_texte.Text.Replace(vbCrLf, "|")
+            Dim strT As String = TB_texte.Text.Replace(vbCrLf, "|").Replace(vbLf, "|")
             ' Only a real change writes the text, records an undo step and redraws.
             If Main.DGV_textes.Rows(nl).Cells(Main.Col_texte.Name).Value <> strT Then
                 Main.inhib_cellValueChange = True

@@ -414,10 +414,11 @@ Partial Public Class Main
         Dim nbSt As Integer = lignesTrad.Count
 
         If nbSt > 0 Then
-            ' Lines are counted by splitting on CR, so the count is the number of line breaks plus
-            ' one. That is why the cases above never end the text box with a line break: a
-            ' trailing break would add an empty element and make the count differ from lignesTrad.
-            Dim txtLig() As String = DecoupeSub.TB_decoupeTexte.Text.Split(CType(vbCr, Char))
+            ' Lines are counted by splitting on line breaks (CRLF, CR, or LF as typed under Mono), so
+            ' the count is the number of line breaks plus one. That is why the cases above never end
+            ' the text box with a line break: a trailing break would add an empty element and make
+            ' the count differ from lignesTrad.
+            Dim txtLig() As String = DecoupeSub.TB_decoupeTexte.Text.Replace(vbCrLf, vbCr).Split(CType(vbCr, Char), CType(vbLf, Char))
 
             'txtLig.GetLength(0)= nombre de saut de ligne + 1
             If txtLig.GetLength(0) = nbSt Then
@@ -571,6 +572,17 @@ Partial Public Class Main
 
     End Sub
 
+    ''' <summary>
+    ''' Starts the browser. When it can't be started, the program goes on and says so in the log.
+    ''' </summary>
+    Private Sub lance_navigateur(processus As Process)
+        Try
+            processus.Start()
+        Catch ex As Exception
+            TB_log.AppendText("Le navigateur n'a pas pu être lancé (" & processus.StartInfo.FileName & ") : " & ex.Message & vbCrLf)
+        End Try
+    End Sub
+
     Private Sub TSM_Fenetre_deepL_Click(sender As Object, e As EventArgs) Handles TSM_Fenetre_deepL.Click
         Dim c As WINDOWPLACEMENT
 
@@ -609,7 +621,7 @@ Partial Public Class Main
             proc.StartInfo.FileName = navigateur
             ' The translator address comes first, followed by the browser options.
             proc.StartInfo.Arguments = "https://www.deepl.com/translator " & ligneCommande
-            proc.Start()
+            lance_navigateur(proc)
 
             ' recherche titre de la fenetre
             Do
@@ -723,7 +735,7 @@ Partial Public Class Main
 
             proc.StartInfo.FileName = navigateur
             proc.StartInfo.Arguments = "https://translate.google.fr/?sl=en&tl=fr&op=translate " & ligneCommande
-            proc.Start()
+            lance_navigateur(proc)
 
             ' recherche titre de la fenetre
             Do

@@ -41,7 +41,7 @@ Partial Public Class Main
             ' The translator URL comes first, then ligneCommande after a space, as further browser
             ' arguments.
             p.StartInfo.Arguments = "https://www.bing.com/translator?from=en&to=fr&setlang=fr " & ligneCommande
-            p.Start()
+            lance_navigateur(p)
 
             ' Up to six scans with 500 ms pauses between them, about 2.5 seconds on the UI thread,
             ' waiting for a window whose title contains txtBing. If none appears, hdleFen stays 0
@@ -148,7 +148,7 @@ sortie:
             Dim p As New Process
             p.StartInfo.FileName = navigateur
             p.StartInfo.Arguments = "http://www.reverso.net/text_translation.aspx?lang=FR " & ligneCommande
-            p.Start()
+            lance_navigateur(p)
 
             Dim cpt As Integer = 6
             While True
@@ -244,7 +244,7 @@ sortie:
             Dim p As New Process
             p.StartInfo.FileName = navigateur
             p.StartInfo.Arguments = "https://context.reverso.net/traduction/ " & ligneCommande
-            p.Start()
+            lance_navigateur(p)
 
             Dim cpt As Integer = 6
             While True
@@ -387,6 +387,8 @@ sortie:
         Configuration.ChB_ponctuation.Checked = ponctuation
         Configuration.TB_masque.Text = masque
 
+        ' Under Mono a dialog shown again keeps the result of its last OK when its close box is used.
+        Configuration.DialogResult = DialogResult.None
         If Configuration.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             ' Text is converted implicitly on assignment. Lower limits follow: arrow steps at
             ' least 5, base delays at least 0, clipboard delays at least 100.

@@ -111,6 +111,8 @@ Partial Public Class Main
     ' -------------------- durées et fréquence --------------------
 
     Private Sub MN_ajout_duree_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MN_ajout_duree.Click
+        ' Under Mono a dialog shown again keeps the result of its last OK when its close box is used.
+        offset.DialogResult = DialogResult.None
         If offset.ShowDialog() <> DialogResult.OK Then Exit Sub
         Dim lignes As New List(Of Integer)
         For i As Integer = 0 To DGV_textes.Rows.Count - 1
@@ -124,6 +126,7 @@ Partial Public Class Main
     ''' is multiplied by current / wanted, so 25 to 23.976 makes them 4.27 % later.
     ''' </summary>
     Private Sub MN_framerate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MN_framerate.Click
+        framerate.DialogResult = DialogResult.None
         If framerate.ShowDialog() <> DialogResult.OK Then Exit Sub
         If Val(framerate.CB_fv.Text) <= 0 Or Val(framerate.CB_fa.Text) <= 0 Then Exit Sub
         Dim rapport As Double = Val(framerate.CB_fa.Text) / Val(framerate.CB_fv.Text)
@@ -215,6 +218,7 @@ Partial Public Class Main
     Private Sub MN_sauve_projet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MN_sauve_projet.Click
         If nom_projet = "" Then
             NouveauProjet.TB_nom.Text = Path.GetFileNameWithoutExtension(fichierVideo)
+            NouveauProjet.DialogResult = DialogResult.None
             If NouveauProjet.ShowDialog() <> DialogResult.OK OrElse NouveauProjet.TB_nom.Text = "" Then Exit Sub
             nom_projet = NouveauProjet.TB_nom.Text
             Dim ondeProjet As String = rep_application & "\Projets\" & nom_projet & ".wav"

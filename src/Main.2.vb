@@ -171,6 +171,7 @@ Partial Public Class Main
         End Try
 
 
+        Application.AddMessageFilter(Me)
         TaillesEcrans() 'après initialisation des taille d'écran
 
         ' The drawing area is split in thirds: the reference zone starts at one third of the

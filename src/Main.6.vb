@@ -3,6 +3,19 @@ Imports System.Text
 
 Partial Public Class Main
     Inherits System.Windows.Forms.Form
+    Implements IMessageFilter
+
+    ''' <summary>
+    ''' Under Mono the wheel goes to the control that has the focus, which the panel can't take: a
+    ''' wheel turned over the panel is handed to PB_Draw_MouseWheel (its delta is the high word).
+    ''' </summary>
+    Private Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+        If m.Msg <> &H20A Then Return False
+        Dim position As Point = PB_Draw.PointToClient(MousePosition)
+        If Not PB_Draw.ClientRectangle.Contains(position) Then Return False
+        PB_Draw_MouseWheel(PB_Draw, New MouseEventArgs(MouseButtons.None, 0, position.X, position.Y, CInt(m.WParam.ToInt64() << 32 >> 48)))
+        Return True
+    End Function
 
     Private Sub PB_Draw_MouseWheel(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles PB_Draw.MouseWheel
         ' Tag 1 puts the wheel in zoom mode; otherwise the wheel scrolls the waveform.
@@ -348,7 +361,7 @@ Partial Public Class Main
                 fichier = New IO.StreamWriter(FfichierST, False, System.Text.Encoding.BigEndianUnicode)
             End If
             If MN_codage_ANSI.Checked Then
-                fichier = New IO.StreamWriter(FfichierST, False, System.Text.Encoding.Default)
+                fichier = New IO.StreamWriter(FfichierST, False, System.Text.Encoding.GetEncoding(System.Globalization.CultureInfo.CurrentCulture.TextInfo.ANSICodePage))
             End If
             Dim numero = 1
             Dim ligne As String = ""

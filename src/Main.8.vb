@@ -293,7 +293,7 @@ Partial Public Class Main
                     codage = Encoding.UTF8
                     type = "UTF8 sans BOM"
                 Else
-                    codage = System.Text.Encoding.Default
+                    codage = System.Text.Encoding.GetEncoding(System.Globalization.CultureInfo.CurrentCulture.TextInfo.ANSICodePage)
                     type = "ANSI"
                 End If
 

@@ -90,6 +90,9 @@ Public Class EditionTests
         Assert.Equal({"500", "00:00:00.500", "5500", "1000"}, {Cellule(0, START), Cellule(0, DEBUT), Cellule(2, STOPS), Cellule(0, REF_START)})
         Clique(F.MN_undo)
         Assert.Equal("1000", Cellule(0, START))
+        ' Closed by its close box, the dialog shown again changes nothing.
+        Programme.AvecDialogue(Sub() F.MN_ajout_duree.PerformClick(), Sub(d) d.Close())
+        Assert.Equal("1000", Cellule(0, START))
     End Sub
 
     <Fact>
@@ -150,6 +153,22 @@ Public Class EditionTests
         Assert.Equal({&HFF, &HFE}, {octets(0), octets(1)})
         Assert.Contains("00:00:03,000 --> 00:00:04,000" & Environment.NewLine & "Deux", Text.Encoding.Unicode.GetString(octets))
         Clique(F.MN_codage_UTF8)
+    End Sub
+
+    <Fact>
+    Public Sub Le_codage_ANSI_ecrit_et_relit_la_page_de_code_windows()
+        Charge(Srt("1000 --> 2000|Été"))
+        Clique(F.MN_codage_ANSI)
+        Dim sauve As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".srt")
+        Programme.AvecDialogue(Sub() F.MN_sauve_fichier.PerformClick(), Programme.Fichier(sauve))
+        Clique(F.MN_codage_UTF8)
+        Dim octets As Byte() = File.ReadAllBytes(sauve)
+        Assert.Equal(CByte(AscW("1"c)), octets(0))
+        Assert.Equal({&HC9, &H74, &HE9}, octets.Skip(Array.IndexOf(octets, CByte(&HC9))).Take(3).Select(Function(o) CInt(o)))
+        ' A subtitle written by a Windows program in its ANSI code page keeps its accents.
+        File.WriteAllText(sauve, "1" & vbCrLf & "00:00:01,000 --> 00:00:02,000" & vbCrLf & "Déjà vu" & vbCrLf, Text.Encoding.GetEncoding(1252))
+        Charge(sauve)
+        Assert.Equal("Déjà vu", Cellule(0, TEXTE))
     End Sub
 
     <Fact>

@@ -59,6 +59,23 @@ Public Class OndeTests
     End Sub
 
     <Fact>
+    Public Sub La_molette_tournee_sur_le_panneau_le_fait_defiler()
+        Charge(Srt("1000 --> 2000|Un", "90000 --> 91000|Deux"))
+        Dim molette = Function(delta As Integer)
+                          Return Programme.Ui(Function()
+                                                  ' The wheel goes to the grid, which has the focus, while the pointer is over the panel.
+                                                  Cursor.Position = F.PB_Draw.PointToScreen(New Point(100, 10))
+                                                  Dim m As Message = Message.Create(F.DGV_textes.Handle, &H20A, New IntPtr(delta << 16), IntPtr.Zero)
+                                                  Return CType(F, IMessageFilter).PreFilterMessage(m)
+                                              End Function)
+                      End Function
+        Assert.True(molette(120))
+        Assert.True(Resynchro.Module1.grapheStart > 0)
+        Assert.True(molette(-120))
+        Assert.Equal(0, Resynchro.Module1.grapheStart)
+    End Sub
+
+    <Fact>
     Public Sub Le_mode_souris_passe_du_defilement_au_zoom()
         Dim clic = Sub() Programme.Ui(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F.Lab_mode_souris, {EventArgs.Empty}))
         clic()

@@ -37,7 +37,9 @@ Public Class SelectionTests
         Programme.Ui(Sub()
                          With Resynchro.My.MyProject.Forms.Edition
                              Assert.Equal({"1", "1000", "Deux"}, {CStr(.TB_buffer.Tag), .TB_duree.Text, .TB_buffer.Text})
-                             .TB_texte.Text = "Deux" & vbCrLf & "bis"
+                             ' A line break typed under Mono is LF.
+                             .TB_texte.Text = "Deux" & vbLf & "bis"
+                             Assert.Equal({"4", "3"}, {CStr(.DGV_longueur.Rows(0).Cells(0).Value), CStr(.DGV_longueur.Rows(1).Cells(0).Value)})
                              .BT_ok.PerformClick()
                          End With
                      End Sub)

@@ -73,10 +73,21 @@ Public Class TraductionTests
         ' My.Forms is kept per thread: the program's windows are those of its own thread.
         Dim decoupe = Programme.Ui(Function() Resynchro.My.MyProject.Forms.DecoupeSub)
         Assert.Equal("Un de plus" & vbCrLf & "Deux", Programme.Ui(Function() decoupe.TB_decoupeTexte.Text))
-        Programme.Ui(Sub() decoupe.BT_decoupeValider.PerformClick())
+        ' The line broken again by hand: a break typed under Mono is LF.
+        Programme.Ui(Sub()
+                         decoupe.TB_decoupeTexte.Text = "Un de plus" & vbLf & "Deux"
+                         decoupe.BT_decoupeValider.PerformClick()
+                     End Sub)
         Assert.Equal({"Un de plus", "Deux", "Cinq"}, {Cellule(0, TEXTE), Cellule(1, TEXTE), Cellule(2, TEXTE)})
         Assert.Equal({"1000", "2500"}, {Cellule(0, START), Cellule(1, START)})
         Programme.Ui(Sub() decoupe.BT_decoupeFermer.PerformClick())
+    End Sub
+
+    <Fact>
+    Public Sub Sans_navigateur_le_programme_continue_et_le_dit()
+        Programme.Ui(Sub() F.BT_clear.PerformClick())
+        Clique(F.TSM_Fenetre_deepL)
+        Assert.Contains("Le navigateur n'a pas pu être lancé", Journal())
     End Sub
 
     <Fact>
