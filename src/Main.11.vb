@@ -414,11 +414,12 @@ Partial Public Class Main
         Dim nbSt As Integer = lignesTrad.Count
 
         If nbSt > 0 Then
-            ' Lines are counted by splitting on line breaks (CRLF, CR, or LF as typed under Mono), so
-            ' the count is the number of line breaks plus one. That is why the cases above never end
-            ' the text box with a line break: a trailing break would add an empty element and make
-            ' the count differ from lignesTrad.
-            Dim txtLig() As String = DecoupeSub.TB_decoupeTexte.Text.Replace(vbCrLf, vbCr).Split(CType(vbCr, Char), CType(vbLf, Char))
+            ' Lines are counted by splitting on CR, so the count is the number of line breaks plus
+            ' one. That is why the cases above never end the text box with a line break: a
+            ' trailing break would add an empty element and make the count differ from lignesTrad.
+            ' A break typed under Mono is a lone LF: it becomes a CR, while an LF after a CR or a
+            ' CRLF is still dropped below.
+            Dim txtLig() As String = Regex.Replace(DecoupeSub.TB_decoupeTexte.Text, "(?<!\r\n?)\n", vbCr).Split(CType(vbCr, Char))
 
             'txtLig.GetLength(0)= nombre de saut de ligne + 1
             If txtLig.GetLength(0) = nbSt Then
