@@ -364,7 +364,7 @@ Partial Public Class Main
                 fichier = New IO.StreamWriter(FfichierST, False, System.Text.Encoding.BigEndianUnicode)
             End If
             If MN_codage_ANSI.Checked Then
-                fichier = New IO.StreamWriter(FfichierST, False, System.Text.Encoding.GetEncoding(System.Globalization.CultureInfo.CurrentCulture.TextInfo.ANSICodePage))
+                fichier = New IO.StreamWriter(FfichierST, False, codage_ANSI())
             End If
             Dim numero = 1
             Dim ligne As String = ""

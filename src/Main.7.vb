@@ -335,7 +335,7 @@ Partial Public Class Main
 
                 End If
                 If MN_codage_ANSI.Checked Then
-                    sw = New System.IO.StreamWriter(nom_sauv, False, System.Text.Encoding.GetEncoding(System.Globalization.CultureInfo.CurrentCulture.TextInfo.ANSICodePage))
+                    sw = New System.IO.StreamWriter(nom_sauv, False, codage_ANSI())
                 End If
 
                 Dim nblignes As Integer = 1

@@ -232,6 +232,13 @@ Partial Public Class Main
         Invoke(DintegreFormeOnde)
     End Sub
 
+    ''' <summary>
+    ''' The ANSI code page, which Encoding.Default gives on Windows and not under Mono (UTF-8 there).
+    ''' </summary>
+    Private Function codage_ANSI() As Encoding
+        Return Encoding.GetEncoding(Globalization.CultureInfo.CurrentCulture.TextInfo.ANSICodePage)
+    End Function
+
     Private Function determine_type_codage(ByVal chemin As String) As Encoding
 
         Dim stream As New FileStream(chemin, FileMode.Open, FileAccess.Read, FileShare.Read)
@@ -293,7 +300,7 @@ Partial Public Class Main
                     codage = Encoding.UTF8
                     type = "UTF8 sans BOM"
                 Else
-                    codage = System.Text.Encoding.GetEncoding(System.Globalization.CultureInfo.CurrentCulture.TextInfo.ANSICodePage)
+                    codage = codage_ANSI()
                     type = "ANSI"
                 End If
 

@@ -115,7 +115,7 @@ Partial Public Class Main
         For Each cellule As DataGridViewCell In DGV_textes.SelectedCells
             If cellule.ColumnIndex = Col_texte.Index Then
                 Edition.TB_buffer.Tag = cellule.RowIndex
-                Edition.TB_duree.Text = (Val(DGV_textes.Rows(cellule.RowIndex).Cells(Col_txt_stop.Name).Value) - Val(DGV_textes.Rows(cellule.RowIndex).Cells(Col_txt_start.Name).Value)).ToString
+                Edition.TB_duree.Text = (Val(cellule.OwningRow.Cells(Col_txt_stop.Name).Value) - Val(cellule.OwningRow.Cells(Col_txt_start.Name).Value)).ToString
                 Edition.TB_buffer.Text = cellule.Value
                 Exit For
             End If
