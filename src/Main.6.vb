@@ -192,6 +192,15 @@ Partial Public Class Main
         End Select
     End Sub
 
+    ''' <summary>
+    ''' The menu is set to the selection at hand each time it opens, and does not open with nothing
+    ''' to offer.
+    ''' </summary>
+    Private Sub CTM_pb_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles CTM_pb.Opening
+        positionne_flags_CTM_pb_et_raccourcis_clavier()
+        e.Cancel = Not CTM_pb.Items.Cast(Of ToolStripItem).Any(Function(item) item.Available)
+    End Sub
+
     Private Sub PB_Draw_SizeChanged(sender As Object, e As System.EventArgs) Handles PB_Draw.SizeChanged
         'recrer les bitmap si besoin
         If picDraw Is Nothing Then Exit Sub

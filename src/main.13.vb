@@ -103,15 +103,14 @@ Partial Public Class Main
     End Sub
 
     ''' <summary>
-    ''' The panel shows the selected subtitles, its context menu offers what fits them, and the
-    ''' edit window takes the first selected subtitle to resynchronise.
+    ''' The panel shows the selected subtitles, and the edit window takes the first selected
+    ''' subtitle to resynchronise.
     ''' </summary>
     Private Sub DGV_textes_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DGV_textes.SelectionChanged
         If inhib_selChange Then Exit Sub
         dessin_globale()
         DrawAudio()
         PB_Draw.Refresh()
-        positionne_flags_CTM_pb_et_raccourcis_clavier()
         For Each cellule As DataGridViewCell In DGV_textes.SelectedCells
             If cellule.ColumnIndex = Col_texte.Index Then
                 Edition.TB_buffer.Tag = cellule.RowIndex

@@ -24,6 +24,19 @@ Public Class SelectionTests
         Return Programme.Ui(Function() CType(F.PB_Draw.Image, Bitmap).GetPixel(X(ms), Bas()).ToArgb())
     End Function
 
+    ''' <summary>
+    ''' The items that the panel's menu offers when it opens on the band of the subtitles, or
+    ''' Nothing when it does not open.
+    ''' </summary>
+    Private Shared Function Menu() As String()
+        Return Programme.Ui(Function()
+                                F.CTM_pb.Show(F.PB_Draw, New Point(X(500), Bas()))
+                                If Not F.CTM_pb.Visible Then Return Nothing
+                                F.CTM_pb.Close()
+                                Return F.CTM_pb.Items.OfType(Of ToolStripMenuItem).Where(Function(i) i.Available).Select(Function(i) i.Name).ToArray()
+                            End Function)
+    End Function
+
     <Fact>
     Public Sub Le_sous_titre_choisi_se_montre_dans_le_panneau_le_menu_et_la_fenetre_d_edition()
         Charge(Trois(), Srt("1000 --> 2000|One"))
@@ -31,7 +44,7 @@ Public Class SelectionTests
         Souris("MouseDown", MouseButtons.Left, X(3900), Bas())
         Souris("MouseUp", MouseButtons.Left, X(3900), Bas())
         Assert.Equal({Color.DarkGreen.ToArgb(), Color.Black.ToArgb()}, {Pixel(3900), Pixel(5900)})
-        Assert.Equal({True, False}, Programme.Ui(Function() {F.CTM_pb_del_comble.Available, F.CTM_pb_deux_en_un.Available}))
+        Assert.Equal({"CTM_pb_del_comble"}, Menu())
         ' The edit window shows the subtitle, and its OK changes it in one undo step.
         Dim avant As Integer = Pas()
         Programme.Ui(Sub()
@@ -48,7 +61,14 @@ Public Class SelectionTests
         ' Dragged on to the next subtitle: two neighbours may be joined.
         Souris("MouseMove", MouseButtons.Left, X(5500), Bas())
         Assert.Equal(Color.DarkGreen.ToArgb(), Pixel(5900))
-        Assert.True(Programme.Ui(Function() F.CTM_pb_deux_en_un.Available))
+        Assert.Equal({"CTM_pb_del_comble", "CTM_pb_deux_en_un"}, Menu())
+        ' A click between the boxes clears the selection: the menu has nothing to offer and stays shut.
+        Souris("MouseDown", MouseButtons.Left, X(2500), Bas())
+        Souris("MouseUp", MouseButtons.Left, X(2500), Bas())
+        Assert.Null(Menu())
+        ' It opens again on the next box chosen.
+        Souris("MouseDown", MouseButtons.Left, X(1500), Bas())
+        Assert.Equal({"CTM_pb_del_comble"}, Menu())
     End Sub
 
     <Fact>
