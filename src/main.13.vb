@@ -89,6 +89,8 @@ Partial Public Class Main
 
         If e.ColumnIndex <> Col_texte.Index Then Exit Sub
         If inhib_cellValueChange Then Exit Sub
+        ' A cell left without a change (Mono commits it all the same) makes no undo step.
+        If Pt_undo >= 0 AndAlso e.RowIndex < undo(Pt_undo).GetLength(0) AndAlso undo(Pt_undo).GetValue(e.RowIndex, e.ColumnIndex) = DGV_textes(e.ColumnIndex, e.RowIndex).Value Then Exit Sub
 
         If MN_longueurLigne.Checked Then
             valoriser_lignes_trop_longues(False)

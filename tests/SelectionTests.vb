@@ -72,7 +72,7 @@ Public Class SelectionTests
     End Sub
 
     <Fact>
-    Public Sub Un_texte_tape_se_dessine_et_s_annule_en_un_pas_sans_pas_de_chargement_ni_d_annulation()
+    Public Sub Un_texte_tape_se_dessine_et_s_annule_en_un_pas_sans_pas_de_chargement_d_annulation_ni_de_cellule_inchangee()
         Charge(Trois(), Srt("1000 --> 2000|One"))
         ' One step for each file loaded.
         Assert.Equal(2, Pas())
@@ -89,6 +89,12 @@ Public Class SelectionTests
         Assert.NotEqual(dessin, Pixel(3100))
         Clique(F.MN_undo)
         Assert.Equal({"Deux", "3"}, {Cellule(1, TEXTE), Pas().ToString})
+        ' The cell opened and left without a change drops nothing that can be brought back.
+        Programme.Ui(Sub()
+                         F.DGV_textes.CurrentCell = F.DGV_textes.Rows(1).Cells(TEXTE)
+                         F.DGV_textes.BeginEdit(True)
+                         F.DGV_textes.CurrentCell = F.DGV_textes.Rows(0).Cells(TEXTE)
+                     End Sub)
         Clique(F.MN_redo)
         Assert.Equal(New String("x"c, 45), Cellule(1, TEXTE))
         Clique(F.MN_longueurLigne)
