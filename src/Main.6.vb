@@ -7,13 +7,14 @@ Partial Public Class Main
 
     ''' <summary>
     ''' Under Mono the wheel goes to the control that has the focus, which the panel can't take: a
-    ''' wheel turned over the panel, unless another window has the focus, is handed to
-    ''' PB_Draw_MouseWheel (its delta is the high word).
+    ''' wheel turned over the panel, unless it goes to another window or to a list opened over
+    ''' the panel, which belongs to no form, is handed to PB_Draw_MouseWheel (its delta is the
+    ''' high word).
     ''' </summary>
     Private Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
         If m.Msg <> &H20A Then Return False
-        Dim fenetre As Form = Control.FromChildHandle(m.HWnd)?.FindForm()
-        If fenetre IsNot Nothing AndAlso fenetre IsNot Me Then Return False
+        Dim controle As Control = Control.FromChildHandle(m.HWnd)
+        If controle IsNot Nothing AndAlso controle.FindForm() IsNot Me Then Return False
         Dim position As Point = PB_Draw.PointToClient(MousePosition)
         If Not PB_Draw.ClientRectangle.Contains(position) Then Return False
         PB_Draw_MouseWheel(PB_Draw, New MouseEventArgs(MouseButtons.None, 0, position.X, position.Y, CInt(m.WParam.ToInt64() << 32 >> 48)))

@@ -76,6 +76,23 @@ Public Class OndeTests
     End Sub
 
     <Fact>
+    Public Sub La_molette_sur_la_liste_ouverte_du_zoom_est_laissee_a_la_liste()
+        Dim pris As Boolean = Programme.Ui(Function()
+                                               ' The open list lies over the panel, and the wheel goes to it.
+                                               F.CB_zoomH.DroppedDown = True
+                                               Dim liste As Control = GetType(ComboBox).GetField("listbox_ctrl", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F.CB_zoomH)
+                                               Cursor.Position = liste.PointToScreen(New Point(10, liste.Height - 10))
+                                               Dim m As Message = Message.Create(liste.Handle, &H20A, New IntPtr(120 << 16), IntPtr.Zero)
+                                               Try
+                                                   Return CType(F, IMessageFilter).PreFilterMessage(m)
+                                               Finally
+                                                   F.CB_zoomH.DroppedDown = False
+                                               End Try
+                                           End Function)
+        Assert.False(pris)
+    End Sub
+
+    <Fact>
     Public Sub Le_mode_souris_passe_du_defilement_au_zoom()
         Dim clic = Sub() Programme.Ui(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F.Lab_mode_souris, {EventArgs.Empty}))
         clic()
