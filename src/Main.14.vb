@@ -59,6 +59,8 @@ Partial Public Class Main
                 End If
             Next
         Next
+        ' Under Mono a new style colour doesn't repaint its cell.
+        DGV_textes.Invalidate()
     End Sub
 
     Private Function ligne_trop_longue(ByVal texte As String) As Boolean
@@ -104,6 +106,7 @@ Partial Public Class Main
                 End If
             End If
         Next
+        DGV_textes.Invalidate()
         dessin_globale()
         DrawAudio()
     End Sub

@@ -4,6 +4,21 @@ Public Class EditionTests
         Return Srt("1000 --> 2000|Un", "3000 --> 4000|Deux", "5000 --> 6000|Trois")
     End Function
 
+    ''' <summary>
+    ''' The colour that the screen shows at the right end of a grid cell once the window has
+    ''' painted what it was asked to.
+    ''' </summary>
+    Private Shared Function Ecran(ligne As Integer, colonne As Integer) As Integer
+        Return Programme.Ui(Function()
+                                Application.DoEvents()
+                                Dim cadre As Rectangle = F.DGV_textes.RectangleToScreen(F.DGV_textes.GetCellDisplayRectangle(colonne, ligne, False))
+                                Using image As New Bitmap(1, 1), dessin As Graphics = Graphics.FromImage(image)
+                                    dessin.CopyFromScreen(cadre.Right - 5, cadre.Top + cadre.Height \ 2, 0, 0, New Size(1, 1))
+                                    Return image.GetPixel(0, 0).ToArgb()
+                                End Using
+                            End Function)
+    End Function
+
     <Fact>
     Public Sub Annuler_et_retablir_parcourent_les_modifications()
         Charge(Trois())
@@ -50,8 +65,10 @@ Public Class EditionTests
         Assert.True(Programme.Ui(Function() F.MN_longueurLigne.Checked))
         Assert.Equal({marque, Color.Empty, Color.Empty}, {Couleur(0, TEXTE), Couleur(1, TEXTE), Couleur(2, TEXTE)})
         Assert.Equal({Color.Empty, marque}, {Couleur(0, REF), Couleur(1, REF)})
+        Assert.Equal(marque.ToArgb(), Ecran(0, TEXTE))
         Clique(F.MN_longueurLigne)
         Assert.Equal(Color.Empty, Couleur(0, TEXTE))
+        Assert.Equal(Color.White.ToArgb(), Ecran(0, TEXTE))
         Assert.Equal(Color.Empty, Couleur(1, REF))
     End Sub
 
@@ -63,8 +80,10 @@ Public Class EditionTests
         Clique(F.MN_VousTu)
         Assert.Equal(Programme.Ui(Function() {F.coul_vous, F.coul_tu, F.coul_tvous, Color.Empty, Color.Empty}),
                      {Couleur(0, TEXTE), Couleur(1, TEXTE), Couleur(2, TEXTE), Couleur(3, TEXTE), Couleur(4, TEXTE)})
+        Assert.Equal(Programme.Ui(Function() F.coul_tvous.ToArgb()), Ecran(2, TEXTE))
         Clique(F.MN_VousTu)
         Assert.Equal(Color.Empty, Couleur(2, TEXTE))
+        Assert.Equal(Color.White.ToArgb(), Ecran(2, TEXTE))
     End Sub
 
     <Fact>
