@@ -181,6 +181,8 @@ Partial Public Class Main
                 oldpoint = New Point(e.X, e.Y)
 
                 DGV_textes.ClearSelection()
+                ' Under Mono ClearSelection raises no SelectionChanged.
+                DGV_textes_SelectionChanged(Nothing, Nothing)
 
                 Dim x As Integer = e.X
                 Dim y As Integer = e.Y

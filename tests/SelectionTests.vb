@@ -62,9 +62,11 @@ Public Class SelectionTests
         Souris("MouseMove", MouseButtons.Left, X(5500), Bas())
         Assert.Equal(Color.DarkGreen.ToArgb(), Pixel(5900))
         Assert.Equal({"CTM_pb_del_comble", "CTM_pb_deux_en_un"}, Menu())
-        ' A click between the boxes clears the selection: the menu has nothing to offer and stays shut.
+        ' A click between the boxes clears the selection, on the panel too: the menu has nothing to
+        ' offer and stays shut.
         Souris("MouseDown", MouseButtons.Left, X(2500), Bas())
         Souris("MouseUp", MouseButtons.Left, X(2500), Bas())
+        Assert.Equal({Color.Black.ToArgb(), Color.Black.ToArgb()}, {Pixel(3900), Pixel(5900)})
         Assert.Null(Menu())
         ' It opens again on the next box chosen.
         Souris("MouseDown", MouseButtons.Left, X(1500), Bas())
