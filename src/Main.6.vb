@@ -10,8 +10,12 @@ Partial Public Class Main
     ''' wheel turned over the panel, unless it goes to another window or to a list opened over
     ''' the panel, which belongs to no form, is handed to PB_Draw_MouseWheel (its delta is the
     ''' high word).
+    ''' Under Mono the grid hands the keys of its cell's editor to no form: Main_KeyDown gets them
+    ''' here, as the form's KeyPreview gives them to it on Windows, and a key that it holds back
+    ''' goes no further.
     ''' </summary>
     Private Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+        If m.Msg = &H100 AndAlso Type.GetType("Mono.Runtime") IsNot Nothing AndAlso DGV_textes.IsCurrentCellInEditMode AndAlso m.HWnd = DGV_textes.EditingControl.Handle Then Return ProcessKeyEventArgs(m)
         If m.Msg <> &H20A Then Return False
         Dim controle As Control = Control.FromChildHandle(m.HWnd)
         If controle IsNot Nothing AndAlso controle.FindForm() IsNot Me Then Return False

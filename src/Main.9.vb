@@ -382,13 +382,18 @@ Partial Public Class Main
                 ' inhibKB makes Main_KeyDown return at once, so the characters sent here are not
                 ' taken as shortcuts.
                 inhibKB = True
-                ' Braces are sent as "{{}" and "{}}" because SendKeys treats braces as special
-                ' characters.
-                SendKeys.Send("{{}")
-                For i1 = 0 To texte.Length - 1
-                    SendKeys.Send(texte.Substring(i1, 1))
-                Next
-                SendKeys.Send("{}}")
+                Try
+                    ' Braces are sent as "{{}" and "{}}" because SendKeys treats braces as special
+                    ' characters.
+                    SendKeys.Send("{{}")
+                    For i1 = 0 To texte.Length - 1
+                        SendKeys.Send(texte.Substring(i1, 1))
+                    Next
+                    SendKeys.Send("{}}")
+                Catch ex As ArgumentException
+                    ' Mono's SendKeys takes no brace: the tag is put at the caret of the cell's editor.
+                    CType(DGV_textes.EditingControl, TextBox).SelectedText = "{" + texte + "}"
+                End Try
                 inhibKB = False
             End If
         Else
