@@ -174,15 +174,11 @@ Partial Public Class Main
                         End Try
                     Next
                 End If
-                ' Under Mono a cell's Selected raises no SelectionChanged.
-                DGV_textes_SelectionChanged(Nothing, Nothing)
             Else
 
                 oldpoint = New Point(e.X, e.Y)
 
                 DGV_textes.ClearSelection()
-                ' Under Mono ClearSelection raises no SelectionChanged.
-                DGV_textes_SelectionChanged(Nothing, Nothing)
 
                 Dim x As Integer = e.X
                 Dim y As Integer = e.Y
@@ -233,6 +229,8 @@ Partial Public Class Main
                     End If
                 End If
             End If
+            ' Under Mono neither ClearSelection nor a cell's Selected raises SelectionChanged.
+            DGV_textes_SelectionChanged(Nothing, Nothing)
         ElseIf e.Button = Windows.Forms.MouseButtons.Middle Then
 
             ' The middle button switches the mouse mode through the same handler as its label.
