@@ -22,10 +22,10 @@ Public Class DecoupeSub
     End Sub
     ''' <summary>
     ''' This handles both LocationChanged and SizeChanged, and saves config on every event while
-    ''' inhibDecoupe is False.
+    ''' inhibDecoupe is False and the window is not minimized.
     ''' </summary>
     Private Sub DecoupeSub_LocationChanged(sender As Object, e As EventArgs)
-        If inhibDecoupe = False Then
+        If inhibDecoupe = False AndAlso Me.WindowState <> FormWindowState.Minimized Then
             txtDecX = Me.Location.X
             txtDecY = Me.Location.Y
             txtDecW = Me.Size.Width
@@ -74,7 +74,9 @@ Public Class DecoupeSub
             Dim wordsTrad = ligneTrad.TrimEnd(" "c).Split(" "c)
             nbwords_multi.Add(wordsTrad.Count())
             txtMulti &= ligneTrad
-            Dim last As String = txtMulti.Substring(txtMulti.Length - 1, 1)
+            ' An empty original line has no last character and is joined like one without
+            ' punctuation.
+            Dim last As String = Strings.Right(txtMulti, 1)
             Select Case last
                 Case ".", ",", "?", "!", ";", """", ":"
                     Dim nbSymb As Integer = 0
@@ -88,7 +90,8 @@ Public Class DecoupeSub
                     Next
                     ' Finds the same occurrence of that symbol in the remaining translation. If it
                     ' is never found, the loop ends with p1 = Length - 1, so the cut takes all the
-                    ' remaining text.
+                    ' remaining text. The last original line takes it all too, and a used-up
+                    ' translation gives an empty piece.
                     Dim p1 As Integer = 0
                     For p1 = 0 To txtDupDecoupe.Length - 2
                         If txtDupDecoupe.Substring(p1, 1) = last Then
@@ -98,6 +101,7 @@ Public Class DecoupeSub
                             End If
                         End If
                     Next
+                    If posO = lignesTrad.Count - 1 OrElse txtDupDecoupe = "" Then p1 = txtDupDecoupe.Length - 1
                     If nbss = 1 Then
                         ' pas de concaténation avec sous-titre précédent
                         Try
@@ -154,10 +158,11 @@ Public Class DecoupeSub
                     Main.TB_log.AppendText("Nb ss titres originaux concaténés: " & nbss.ToString & vbCrLf)
             End Select
         End While
-        txtTradDecoupe = txtTradDecoupe.TrimEnd(vbCr)        '01.10.15
+        ' Drops the line break that ends the last piece, and only that one.
+        txtTradDecoupe = txtTradDecoupe.TrimEnd(vbLf).TrimEnd(vbCr)        '01.10.15
         ' Keeps only the first lignesTrad.Count lines, so the result never has more lines than the
         ' original subtitles.
-        Dim txtArray() As String = txtTradDecoupe.Split(vbCr)
+        Dim txtArray() As String = Split(txtTradDecoupe, vbCrLf)
         If txtArray.GetLength(0) > lignesTrad.Count Then
             txtTradDecoupe = txtArray(0)
             For i As Integer = 1 To lignesTrad.Count - 1
@@ -202,7 +207,7 @@ Public Class DecoupeSub
                 Do
                     pos1 += 1
                     If pos1 > TB_decoupeTexte.Text.Length - 1 Then
-                        pos1 = TB_decoupeTexte.Text.Length - 1
+                        pos1 = Math.Max(TB_decoupeTexte.Text.Length - 1, 0)
                         TB_decoupeTexte.SelectionStart = pos1
                         TB_decoupeTexte.SelectionLength = 0
                         Exit Select

@@ -14,18 +14,20 @@ Public Class EditSeq
     ' bouton loadSeq
     Private Sub BT_loadSeq_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_loadSeq.Click
         Dim fichier As String = rep_application & "\Datas\Sequences\" & CB_sequences.Text
+        ' A name typed without its extension is found as the save names it, with ".txt".
+        If Not File.Exists(fichier) Then fichier &= ".txt"
         If File.Exists(fichier) Then
             DGV.Rows.Clear()
             Dim lignes As String() = File.ReadAllLines(fichier)
 
             For i_l As Integer = 0 To lignes.GetLength(0) - 1
-                ' Text after the first apostrophe is the comment. Anything after a second
-                ' apostrophe is dropped.
+                ' Text after the first apostrophe is the comment, without the space that the save
+                ' puts before it. Anything after a second apostrophe is dropped.
                 Dim ligne_spl As String() = lignes(i_l).Split("'"c)
                 Dim col1 As String = ligne_spl(0)
                 Dim col2 As String = ""
                 If ligne_spl.GetLength(0) > 1 Then
-                    col2 = ligne_spl(1)
+                    col2 = ligne_spl(1).TrimStart(" "c)
                 End If
                 DGV.Rows.Add(col1, col2)
             Next
@@ -67,8 +69,8 @@ Public Class EditSeq
     Private Sub BT_sauvegarde_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_sauvegarde.Click
         If CB_sequences.Text <> "" Then
             Dim fichier As String = rep_application & "\Datas\Sequences\" & CB_sequences.Text
-            ' A name without ".txt" gets the extension, so "login" saves as "login.txt".
-            If Path.GetExtension(fichier) <> ".txt" Then
+            ' A name without ".txt", in any case, gets the extension, so "login" saves as "login.txt".
+            If Path.GetExtension(fichier).ToLowerInvariant() <> ".txt" Then
                 fichier = fichier & ".txt"
             End If
             ' An empty grid writes nothing and leaves any existing file as it was.

@@ -26,11 +26,11 @@ Public Class Edition
     ''' calcul la longueur totale des textes pour être lus lors de la durée affichée
     ''' </summary>
     Private Sub calcul_temp_texte(ByRef lgTot As Integer)
-        ' On empty text the grid keeps its previous rows and lgTot stays 0.
+        ' On empty text the grid is left empty and lgTot stays 0.
+        DGV_longueur.Rows.Clear()
         If TB_texte.Text <> "" Then
             Dim t As String() = Split(TB_texte.Text.Replace(vbCrLf, vbLf), vbLf)
             Dim lg As Integer = 0
-            DGV_longueur.Rows.Clear()
             lgTot = 0
             Dim tx As String = ""
             For i As Integer = 0 To t.Length - 1
@@ -44,6 +44,7 @@ Public Class Edition
                     lgTot += lg
                 Else
                     lg = 0
+                    tx = ""
                 End If
                 ' Row i matches text line i because the grid was cleared above; the colouring
                 ' below depends on that index.
@@ -76,12 +77,12 @@ Public Class Edition
     Private Sub affiche_depassement(ByVal lgTot As Integer)
         'dépassement de durée de texte
         TB_depassDuree.Text = ""
-        If TB_duree.Text <> "" Then
+        If IsNumeric(TB_duree.Text) Then
             ' Each counted character costs 50 duration units. Example: 30 characters give 1500;
             ' with a duration of 1000 and toleranceDuree 20, the allowed time is 1200, so the
             ' overrun shown is 25 %.
             Dim tpsTot As Integer = lgTot * 50
-            ' The duration text is converted implicitly, so non-numeric text raises an exception.
+            ' The duration is read only once it is a number, so a half-typed one shows nothing.
             Dim dur As Integer = TB_duree.Text
             Dim dureeTexte As Integer = dur + (dur * toleranceDuree) / 100
 
@@ -129,7 +130,7 @@ Public Class Edition
     End Sub
 
     Private Sub Edition_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If inhibEdition = False Then
+        If inhibEdition = False AndAlso Me.WindowState <> FormWindowState.Minimized Then
             editionX = Me.Location.X
             editionY = Me.Location.Y
             editionW = Me.Size.Width

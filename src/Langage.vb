@@ -14,6 +14,7 @@ Public Class Langage
         Main.TB_log.AppendText(nom_source + vbCrLf)
         If System.IO.File.Exists(OFD.FileName) Then
           Dim contenu_langue() As String = System.IO.File.ReadAllLines(OFD.FileName)
+          DGV_langue.Rows.Clear()
           For i = 0 To contenu_langue.GetLength(0) - 1
             Dim index As String = ""
             Dim txt_orig As String = ""
@@ -28,7 +29,7 @@ Public Class Langage
               txt_orig = contenu_langue(i)
             End If
             ' The hidden Ordre column stores the line number as four digits. Rows(i) below only
-            ' matches line i because rows are appended in file order.
+            ' matches line i because the table is emptied first and rows are appended in file order.
             DGV_langue.Rows.Add(New Object() {i.ToString("0000"), index, txt_orig})
             If txt_orig <> "" Then
               ' A text that starts with "[" and ends with "]" is a section header and is shown
@@ -44,8 +45,8 @@ Public Class Langage
     End If
   End Sub
   Private Sub TSM_charge_lng_dest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_charge_lng_dest.Click
-    ' The first four lines of the destination file are copied by position into rows 0 to 3, so the
-    ' table must already hold more than four rows.
+    ' The first four lines of the destination file, or as many as it has, are copied by position
+    ' into rows 0 to 3, so the table must already hold more than four rows.
     If DGV_langue.Rows.Count > 4 Then
       With OFD
         .Title = "Sélectionner la langue de destination"
@@ -59,7 +60,7 @@ Public Class Langage
           Main.TB_log.AppendText(nom_dest + vbCrLf)
           If System.IO.File.Exists(OFD.FileName) Then
             Dim contenu_langue() As String = System.IO.File.ReadAllLines(OFD.FileName)
-            For i = 0 To 3
+            For i = 0 To Math.Min(3, contenu_langue.GetLength(0) - 1)
               DGV_langue.Rows(i).Cells(Col_txtDest.Name).Value = contenu_langue(i)
             Next i
             DGV_langue.Rows(0).Cells(Col_txtDest.Name).Style.BackColor = Color.LightGray
@@ -121,8 +122,8 @@ Public Class Langage
           contenu_langue(i) = DGV_langue.Rows(i).Cells(Col_index.Name).Value + "=" + DGV_langue.Rows(i).Cells(Col_txtOr.Name).Value
         End If
       Next i
-      ' The comparison is case-sensitive, so "fr.INI" is saved as "fr.INI.ini".
-      If System.IO.Path.GetExtension(SFD.FileName) <> ".ini" Then
+      ' The comparison ignores case, so "fr.INI" is saved as it is.
+      If System.IO.Path.GetExtension(SFD.FileName).ToLowerInvariant() <> ".ini" Then
         System.IO.File.WriteAllLines(SFD.FileName + ".ini", contenu_langue)
       Else
         System.IO.File.WriteAllLines(SFD.FileName, contenu_langue)
@@ -148,7 +149,7 @@ Public Class Langage
           contenu_langue(i) = DGV_langue.Rows(i).Cells(Col_index.Name).Value + "=" + DGV_langue.Rows(i).Cells(Col_txtDest.Name).Value
         End If
       Next i
-      If System.IO.Path.GetExtension(SFD.FileName) <> ".ini" Then
+      If System.IO.Path.GetExtension(SFD.FileName).ToLowerInvariant() <> ".ini" Then
         System.IO.File.WriteAllLines(SFD.FileName + ".ini", contenu_langue)
       Else
         System.IO.File.WriteAllLines(SFD.FileName, contenu_langue)
@@ -161,11 +162,11 @@ Public Class Langage
       Dim index_cell As Integer = DGV_langue.SelectedCells(0).RowIndex
       If sender.name = CTM_insere_index_au_dessus.Name Then
         ' The new key is one above the highest numeric key in the table. With keys "0003" and
-        ' "0010" it gives "0011". Every non-empty key must convert to an integer.
+        ' "0010" it gives "0011". A key that is not a number, such as "Name", counts as 0.
         Dim index_libre As Integer = 0
         For i = 0 To DGV_langue.Rows.Count - 1
           If DGV_langue.Rows(i).Cells(Col_index.Name).Value <> "" Then
-            Dim index As Integer = DGV_langue.Rows(i).Cells(Col_index.Name).Value
+            Dim index As Integer = Val(DGV_langue.Rows(i).Cells(Col_index.Name).Value)
             If index_libre <= index Then
               index_libre = index + 1
             End If
@@ -187,7 +188,7 @@ Public Class Langage
       Dim index_libre As Integer = 0
       For i = 0 To DGV_langue.Rows.Count - 1
         If DGV_langue.Rows(i).Cells(Col_index.Name).Value <> "" Then
-          Dim index As Integer = DGV_langue.Rows(i).Cells(Col_index.Name).Value
+          Dim index As Integer = Val(DGV_langue.Rows(i).Cells(Col_index.Name).Value)
           If index_libre <= index Then
             index_libre = index + 1
           End If

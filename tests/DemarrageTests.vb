@@ -19,4 +19,30 @@ Public Class DemarrageTests
         Assert.Equal("Algo Trad:" & vbCrLf & "LV seules", Programme.Ui(Function() F.Label_trad.Text))
     End Sub
 
+    <Fact>
+    Public Sub L_editeur_de_langue_charge_une_source_sa_traduction_et_y_ajoute_une_cle()
+        Dim source As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".ini")
+        Dim traduction As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".ini")
+        File.WriteAllLines(source, {"[Common]", "Name=Essai", "LocaleName=xx-XX", "", "0001=Un", "[Menu]", "0002=Deux"})
+        File.WriteAllLines(traduction, {"[Common]", "Name=Test"})
+        Dim langage = Programme.Ui(Function() Resynchro.My.MyProject.Forms.Langage)
+        Clique(F.MN_cf_editLangue)
+        Dim lignes = Function() Programme.Ui(Function() langage.DGV_langue.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(1).Value & "=" & r.Cells(2).Value & "=" & r.Cells(3).Value).ToArray())
+        ' Loaded again, the source takes the place of the first load.
+        Programme.AvecDialogue(Sub() langage.TSM_charge_lng_source.PerformClick(), Programme.Fichier(source))
+        Programme.AvecDialogue(Sub() langage.TSM_charge_lng_source.PerformClick(), Programme.Fichier(source))
+        Assert.Equal(7, lignes().Length)
+        ' A translation shorter than the four header lines fills the lines it has.
+        Programme.AvecDialogue(Sub() langage.TSM_charge_lng_dest.PerformClick(), Programme.Fichier(traduction))
+        Assert.Equal({"=[Common]=[Common]", "Name=Essai=Name=Test", "=LocaleName=xx-XX="}, lignes().Take(3))
+        ' A new key follows the highest number; the header's "Name" is no number.
+        Programme.Ui(Sub()
+                         langage.DGV_langue.ClearSelection()
+                         langage.DGV_langue.Rows(4).Cells(2).Selected = True
+                         langage.CTM_insere_index_au_dessus.PerformClick()
+                     End Sub)
+        Assert.Equal("0003==", lignes()(4))
+        Programme.Ui(Sub() langage.Close())
+    End Sub
+
 End Class
