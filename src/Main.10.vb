@@ -307,14 +307,13 @@ note2:
 				DGV_textes.Rows(DGV_textes.Rows.Count - 1).Cells(col_ligne.Name).Value = "-"
 				DGV_textes.Rows(DGV_textes.Rows.Count - 1).Cells(Col_ligne_ref.Name).Value = "-"
 			End If
-			' A row with the same start time only gets its text replaced. The method then returns
-			' without handling the rest of the list.
+			' A row with the same start time only gets its text replaced, unless the new text is
+			' empty, and the next entry of the list is handled.
 			For j = 0 To DGV_textes.Rows.Count - 1
 				If i_ref = Val(DGV_textes.Rows(j).Cells(Col_txt_start.Name).Value) Then
-					DGV_textes.Rows(j).Cells(6).Value = s_new
+					If s_new <> "" Then DGV_textes.Rows(j).Cells(6).Value = s_new
 					file_txt_ok = True
-					inhib_cellValueChange = False
-					Return
+					GoTo endproc
 				End If
 			Next
 			' Keeps a trailing placeholder so there is room to shift rows down by one.

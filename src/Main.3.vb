@@ -23,8 +23,11 @@ Partial Public Class Main
             Deserialisation = File.OpenRead(nom_fichier)
             ' Rows are applied in file order, and a key that matches no Case is ignored. If a key
             ' appears twice, the later row wins.
-            tableau = lecteur.Deserialize(Deserialisation)
-            Deserialisation.Close()
+            Try
+                tableau = lecteur.Deserialize(Deserialisation)
+            Finally
+                Deserialisation.Close()
+            End Try
             Deserialisation.Dispose()
             For k As Integer = 0 To tableau.GetLength(0) - 1
                 Select Case (tableau(k, 0))

@@ -16,8 +16,12 @@ Partial Public Class Main
             Dim s = New SoapFormatter
             Dim strm As Stream = File.OpenRead(file_val)
 
-            Dim array(,) As String = CType(s.Deserialize(strm), String(,))
-            strm.Close()
+            Dim array(,) As String
+            Try
+                array = CType(s.Deserialize(strm), String(,))
+            Finally
+                strm.Close()
+            End Try
             strm.Dispose()
 
             For f As Integer = 0 To array.GetLength(0) - 1
@@ -142,7 +146,7 @@ Partial Public Class Main
             t1 = GetDC(IntPtr.Zero)
             ecranH = GetDeviceCaps(t1, 117)
             ecranW = GetDeviceCaps(t1, 118)
-            ReleaseDC(t1, IntPtr.Zero)
+            ReleaseDC(IntPtr.Zero, t1)
         Catch ex As Exception
             ' Without user32/gdi32 (Mono), the primary screen as Windows Forms reports it.
             ecranH = Screen.PrimaryScreen.Bounds.Height
@@ -217,6 +221,7 @@ Partial Public Class Main
 
         End If
 
+        gfx.Dispose()
         PB_Draw.Image = picDraw
         GC.Collect()
         inhib = False
@@ -267,6 +272,7 @@ Partial Public Class Main
 
             End If
         End If
+        gfx.Dispose()
 
 
         Dessine_curseur_audio(oldPosition, True)
@@ -358,7 +364,7 @@ Partial Public Class Main
                             Dim y0 As Integer = 5
                             Dim x1 As Integer = (stopref - grapheStart) / niv_zoom
                             Dim y1 As Integer = yMin_Ref - 2
-                            Dim penRef As New Pen(Brushes.White)
+                            Dim penRef As Pen = Pens.White
 
                             If DGV_textes.Rows(f).Cells(Col_ref.Name).Selected Then
                                 gDraw.FillRectangle(Brushes.DarkGreen, X0, y0, x1 - X0, y1 - y0 + zoneDelta)
@@ -370,7 +376,9 @@ Partial Public Class Main
                             If (x1 - X0 - 20) > 0 Then
                                 textref = DGV_textes.Rows(f).Cells(Col_ligne_ref.Name).Value + vbCrLf + DGV_textes.Rows(f).Cells(Col_ref.Name).Value
                                 Dim zone As New Rectangle(X0 + 3, y0 + 2, x1 - X0 - 6, y1 - y0 - 2 + zoneDelta)
-                                gDraw.DrawString(textref, New Font("arial", 10, FontStyle.Regular), Brushes.White, zone)
+                                Using police As New Font("arial", 10, FontStyle.Regular)
+                                    gDraw.DrawString(textref, police, Brushes.White, zone)
+                                End Using
                             End If
                         End If
                     End If
@@ -386,7 +394,7 @@ Partial Public Class Main
                             Dim y0 As Integer = PB_Draw.Height - 3
                             Dim x1 As Integer = (stoptxt - grapheStart) / niv_zoom
                             Dim y1 As Integer = yMax_Txt + 2
-                            Dim penTxt As New Pen(Brushes.Yellow)
+                            Dim penTxt As Pen = Pens.Yellow
 
                             If DGV_textes.Rows(f).Cells(Col_texte.Name).Selected Then
                                 gDraw.FillRectangle(Brushes.DarkGreen, X0, y1 - zoneDelta, x1 - X0, y0 - y1 + zoneDelta)
@@ -401,23 +409,26 @@ Partial Public Class Main
                                 Dim coul As New SolidBrush(Color.Yellow)
 
                                 If DGV_textes.Rows(f).Cells(Col_debut.Name).Style.BackColor = coul_duree Then
-                                    coul = New SolidBrush(coul_duree)
+                                    coul.Color = coul_duree
                                 End If
                                 If DGV_textes.Rows(f).Cells(Col_texte.Name).Style.BackColor = coul_nbCarac Then
-                                    coul = New SolidBrush(coul_nbCarac)
+                                    coul.Color = coul_nbCarac
                                 End If
                                 If DGV_textes.Rows(f).Cells(Col_texte.Name).Style.BackColor = coul_tu Then
-                                    coul = New SolidBrush(coul_tu)
+                                    coul.Color = coul_tu
                                 End If
                                 If DGV_textes.Rows(f).Cells(Col_texte.Name).Style.BackColor = coul_vous Then
-                                    coul = New SolidBrush(coul_vous)
+                                    coul.Color = coul_vous
                                 End If
                                 If DGV_textes.Rows(f).Cells(Col_texte.Name).Style.BackColor = coul_tvous Then
-                                    coul = New SolidBrush(coul_tvous)
+                                    coul.Color = coul_tvous
                                 End If
 
                                 Dim zone As New Rectangle(X0 + 3, y1 - zoneDelta, x1 - X0 - 6, y0 - y1 - 2 + zoneDelta)
-                                gDraw.DrawString(textref, New Font("arial", 10, FontStyle.Regular), coul, zone)
+                                Using police As New Font("arial", 10, FontStyle.Regular)
+                                    gDraw.DrawString(textref, police, coul, zone)
+                                End Using
+                                coul.Dispose()
                             End If
                         End If
                     End If

@@ -61,7 +61,7 @@ Partial Public Class Main
             Dim xRef_fin As Integer = (CInt(DGV_textes.Rows(idx).Cells(col_ref_stop.Name).Value) - grapheStart) / niv_zoom
             Dim yRef_fin As Integer = zminRef - 2
 
-            Dim ligneRef As New Pen(Brushes.White)
+            Dim ligneRef As Pen = Pens.White
             If DGV_textes.Rows(idx).Cells(Col_ref.Name).Selected = True Then
                 ' The fill height includes decalTxt so a selected block is coloured down to the
                 ' middle in the stretched layout.
@@ -74,7 +74,9 @@ Partial Public Class Main
             If (xRef_fin - xRef_deb - 20) > 0 Then
                 txt = DGV_textes.Rows(idx).Cells(Col_ligne_ref.Name).Value + vbCrLf + DGV_textes.Rows(idx).Cells(Col_ref.Name).Value
                 Dim cadreTextS As New Rectangle(xRef_deb + 3, yRef_deb + 2, xRef_fin - xRef_deb - 6, yRef_fin - yRef_deb - 2 + decalTxt)
-                gDraw.DrawString(txt, New Drawing.Font("arial", 10, FontStyle.Regular), Brushes.White, cadreTextS)
+                Using police As New Drawing.Font("arial", 10, FontStyle.Regular)
+                    gDraw.DrawString(txt, police, Brushes.White, cadreTextS)
+                End Using
             End If
         Next
 
@@ -86,7 +88,7 @@ Partial Public Class Main
             Dim xTxt_fin As Integer = (CInt(DGV_textes.Rows(idx).Cells(Col_txt_stop.Name).Value) - grapheStart) / niv_zoom
             Dim yTxt_fin As Integer = zmaxTxt + 2
 
-            Dim ligneTxt As New Pen(Brushes.Yellow)
+            Dim ligneTxt As Pen = Pens.Yellow
 
             If DGV_textes.Rows(idx).Cells(Col_texte.Name).Selected = True Then
                 gDraw.FillRectangle(Brushes.DarkGreen, xTxt_deb, yTxt_fin - decalTxt, xTxt_fin - xTxt_deb, yTxt_deb - yTxt_fin + decalTxt)
@@ -100,14 +102,17 @@ Partial Public Class Main
                 ' The checks run in order and the last match wins, so the precedence is
                 ' coul_tvous, coul_vous, coul_tu, coul_nbCarac, then the duration colour of
                 ' Col_debut, then plain yellow.
-                If DGV_textes.Rows(idx).Cells(Col_debut.Name).Style.BackColor = coul_duree Then c_degrade = New SolidBrush(coul_duree)
-                If DGV_textes.Rows(idx).Cells(Col_texte.Name).Style.BackColor = coul_nbCarac Then c_degrade = New SolidBrush(coul_nbCarac)
-                If DGV_textes.Rows(idx).Cells(Col_texte.Name).Style.BackColor = coul_tu Then c_degrade = New SolidBrush(coul_tu)
-                If DGV_textes.Rows(idx).Cells(Col_texte.Name).Style.BackColor = coul_vous Then c_degrade = New SolidBrush(coul_vous)
-                If DGV_textes.Rows(idx).Cells(Col_texte.Name).Style.BackColor = coul_tvous Then c_degrade = New SolidBrush(coul_tvous)
+                If DGV_textes.Rows(idx).Cells(Col_debut.Name).Style.BackColor = coul_duree Then c_degrade.Color = coul_duree
+                If DGV_textes.Rows(idx).Cells(Col_texte.Name).Style.BackColor = coul_nbCarac Then c_degrade.Color = coul_nbCarac
+                If DGV_textes.Rows(idx).Cells(Col_texte.Name).Style.BackColor = coul_tu Then c_degrade.Color = coul_tu
+                If DGV_textes.Rows(idx).Cells(Col_texte.Name).Style.BackColor = coul_vous Then c_degrade.Color = coul_vous
+                If DGV_textes.Rows(idx).Cells(Col_texte.Name).Style.BackColor = coul_tvous Then c_degrade.Color = coul_tvous
                 Dim cadreText As New Rectangle(xTxt_deb + 3, yTxt_fin - decalTxt, xTxt_fin - xTxt_deb - 6, yTxt_deb - yTxt_fin - 2 + decalTxt)
 
-                gDraw.DrawString(txt, New Drawing.Font("arial", 10, FontStyle.Regular), c_degrade, cadreText)
+                Using police As New Drawing.Font("arial", 10, FontStyle.Regular)
+                    gDraw.DrawString(txt, police, c_degrade, cadreText)
+                End Using
+                c_degrade.Dispose()
             End If
         Next
 
@@ -464,7 +469,7 @@ Partial Public Class Main
 
                         ' When blocks overlap, the last one in ref_ecr order sets the text.
                         If e.X >= xRef_deb And e.X <= xRef_fin Then
-                            TB_rappel_texte.Text = "[" + DGV_textes.Rows(idx).Cells(col_ligne.Name).Value + "] " + DGV_textes.Rows(idx).Cells(Col_ref.Name).Value
+                            TB_rappel_texte.Text = "[" + DGV_textes.Rows(idx).Cells(Col_ligne_ref.Name).Value + "] " + DGV_textes.Rows(idx).Cells(Col_ref.Name).Value
                             val = True
                         End If
                     Next

@@ -214,6 +214,10 @@ Partial Public Class Main
 
         ' The bitmap and its Graphics are rebuilt only when the size really changed.
         If picDraw.Size <> PB_Draw.Size Then
+            ' The old ones are released; the panel shows the new bitmap once it is drawn below.
+            PB_Draw.Image = Nothing
+            gDraw.Dispose()
+            picDraw.Dispose()
             picDraw = New Bitmap(PB_Draw.Width, PB_Draw.Height)
             gDraw = Graphics.FromImage(picDraw)
         End If
@@ -465,8 +469,8 @@ Partial Public Class Main
             Dim sub_texte As String = ""
             If AvecSub Then
                 Dim srt As String = "Sub.srt"
-                ' The subtitle file is named without a folder. The player's working directory is
-                ' not set here, so it is inherited from this process.
+                ' The subtitle file is named without a folder: the player runs in the program's
+                ' folder, where it is written.
                 sub_texte = " -vf ""subtitles=" & srt & """"
             End If
             Panel_masque.BackColor = Color.Navy
@@ -478,8 +482,11 @@ Partial Public Class Main
             End If
             TB_log.AppendText(param & vbCrLf)
             eventHandled = New System.Threading.Tasks.TaskCompletionSource(Of Boolean)()
+            ' The previous player or extraction is released once it has ended.
+            If mprocess IsNot Nothing AndAlso mprocess.HasExited Then mprocess.Dispose()
             mprocess = New Process
             mprocess.StartInfo.FileName = rep_application & "\ffplay.exe"
+            mprocess.StartInfo.WorkingDirectory = rep_application
             mprocess.StartInfo.WindowStyle = ProcessWindowStyle.Normal
             mprocess.StartInfo.Arguments = param
             ' Redirection requires UseShellExecute False. Output and error are drained

@@ -141,8 +141,11 @@ Partial Public Class Main
         Dim tableau(,) As String
         Dim fic As System.IO.Stream = File.OpenRead(OFD.FileName)
         Dim formateur2 As New SoapFormatter
-        tableau = formateur2.Deserialize(fic)
-        fic.Close()
+        Try
+            tableau = formateur2.Deserialize(fic)
+        Finally
+            fic.Close()
+        End Try
         Dim nbcol As Integer = 12
         ' Row 0 of the saved array holds project metadata. Rows 1 to n hold grid rows of 12
         ' columns each, so grid row r comes from array row r + 1.
@@ -408,9 +411,12 @@ Partial Public Class Main
             enc = determine_type_codage(OFD.FileName)
             Dim sr As New System.IO.StreamReader(nom_resync, enc)
             inhib_cellValueChange = True
-            analyse_fichier(sr, True)
-            inhib_cellValueChange = False
-            sr.Close()
+            Try
+                analyse_fichier(sr, True)
+                inhib_cellValueChange = False
+            Finally
+                sr.Close()
+            End Try
             dessin_redraw = True
             file_txt_ok = True
             sauve_config()
@@ -436,8 +442,11 @@ Partial Public Class Main
             If rep_a_sync = "" Then rep_a_sync = rep_ref
             enc = determine_type_codage(OFD.FileName)
             Dim sr As New System.IO.StreamReader(nom_ref, enc)
-            analyse_fichier(sr, False)
-            sr.Close()
+            Try
+                analyse_fichier(sr, False)
+            Finally
+                sr.Close()
+            End Try
             dessin_redraw = True
             file_ref_ok = True
             sauve_config()
@@ -591,7 +600,8 @@ Partial Public Class Main
                 If p < pt_lignes.Count - 1 Then
                     limit = pt_lignes(p + 1)
                 Else
-                    limit = Linelist.Count
+                    ' The last cue's text may end the file with no blank line after it.
+                    limit = Linelist.Count + If(Linelist(Linelist.Count - 1) = "", 0, 1)
                 End If
                 Dim nbl As Integer = limit - cl - 1
                 DGV_textes.Rows(row).Cells(Col_texte.Name).Value = Linelist(cl)
@@ -606,7 +616,7 @@ Partial Public Class Main
             pointeur_fin_ref = 0
             For p As Integer = 0 To pt_lignes.Count - 1
                 row += 1
-                pointeur_fin_ref = row
+                pointeur_fin_ref = row + 1
                 Dim cl = pt_lignes(p)
                 ' Reference cues fill existing rows by index. Rows added past the text end get "-"
                 ' so that saving and the end pointers skip them.
@@ -632,7 +642,7 @@ Partial Public Class Main
                 If p < pt_lignes.Count - 1 Then
                     limit = pt_lignes(p + 1)
                 Else
-                    limit = Linelist.Count
+                    limit = Linelist.Count + If(Linelist(Linelist.Count - 1) = "", 0, 1)
                 End If
                 Dim nbl As Integer = limit - cl - 1
 

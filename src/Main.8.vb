@@ -120,6 +120,7 @@ Partial Public Class Main
               " -acodec pcm_s16le -ac 1 -ar 22050 " & Chr(34) & fichierAudio & Chr(34)
 
         eventHandled = New TaskCompletionSource(Of Boolean)
+        If mprocess IsNot Nothing AndAlso mprocess.HasExited Then mprocess.Dispose()
         mprocess = New Process
         mprocess.StartInfo.FileName = rep_application & "\ffmpeg.exe"
         mprocess.StartInfo.WindowStyle = ProcessWindowStyle.Normal
@@ -253,8 +254,13 @@ Partial Public Class Main
             If bom(0) = &HEF AndAlso bom(1) = &HBB AndAlso bom(2) = &HBF Then
                 codage = Encoding.UTF8
                 type = "UTF8 avec BOM"
-            ElseIf (bom(0) = &HFF AndAlso bom(1) = &HFE) OrElse
-                (bom(0) = &H0 AndAlso bom(1) = &H0 AndAlso bom(2) = &HFE AndAlso bom(3) = &HFF) Then   ' UTF-32, big-endian 
+            ElseIf bom(0) = &HFF AndAlso bom(1) = &HFE AndAlso bom(2) = &H0 AndAlso bom(3) = &H0 Then   ' UTF-32, little-endian
+                codage = Encoding.UTF32
+                type = "UTF32 LE"
+            ElseIf bom(0) = &H0 AndAlso bom(1) = &H0 AndAlso bom(2) = &HFE AndAlso bom(3) = &HFF Then   ' UTF-32, big-endian
+                codage = New UTF32Encoding(True, True)
+                type = "UTF32 BE"
+            ElseIf bom(0) = &HFF AndAlso bom(1) = &HFE Then
                 codage = Encoding.Unicode
                 type = "UTF16 LE"
             ElseIf (bom(0) = &HFE AndAlso bom(1) = &HFF) Then   ' UTF-16, big-endian 

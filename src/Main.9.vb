@@ -476,12 +476,11 @@ Partial Public Class Main
 
     Private Sub MN_chevauchement_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MN_chevauchement.Click
         Dim cpt As Integer = 0
-        ' An exception ends the scan silently. Rows already changed stay changed and are still
-        ' counted below.
-        Try
-            ' Stops at Count - 2 so that numR + 1 is always a valid row. Both rows of a pair must
-            ' not be "-" rows.
-            For numR = 0 To DGV_textes.Rows.Count - 2
+        ' Stops at Count - 2 so that numR + 1 is always a valid row. Both rows of a pair must
+        ' not be "-" rows. A pair whose times cannot be read is left as it is and not counted,
+        ' and the scan goes on.
+        For numR = 0 To DGV_textes.Rows.Count - 2
+            Try
                 If DGV_textes.Rows(numR).Cells(col_ligne.Name).Value <> "-" _
                     AndAlso DGV_textes.Rows(numR + 1).Cells(col_ligne.Name).Value <> "-" Then
                     Dim fin As Integer = DGV_textes.Rows(numR).Cells(Col_txt_stop.Name).Value
@@ -500,9 +499,9 @@ Partial Public Class Main
                         DGV_textes.Rows(numR + 1).Cells(Col_debut.Name).Value = cv.Hours.ToString("00") + ":" + cv.Minutes.ToString("00") + ":" + cv.Seconds.ToString("00") + "." + cv.Milliseconds.ToString("000")
                     End If
                 End If
-            Next
-        Catch ex As Exception
-        End Try
+            Catch ex As Exception
+            End Try
+        Next
         If cpt > 0 Then
             memorise_undo()
             dessin_globale()

@@ -184,10 +184,24 @@ Public Class EditionTests
         Dim octets As Byte() = File.ReadAllBytes(sauve)
         Assert.Equal(CByte(AscW("1"c)), octets(0))
         Assert.Equal({&HC9, &H74, &HE9}, octets.Skip(Array.IndexOf(octets, CByte(&HC9))).Take(3).Select(Function(o) CInt(o)))
-        ' A subtitle written by a Windows program in its ANSI code page keeps its accents.
-        File.WriteAllText(sauve, "1" & vbCrLf & "00:00:01,000 --> 00:00:02,000" & vbCrLf & "Déjà vu" & vbCrLf, Text.Encoding.GetEncoding(1252))
+        ' A subtitle written by a Windows program in its ANSI code page keeps its accents, and the
+        ' last lines of its last subtitle with no blank line after them.
+        File.WriteAllText(sauve, "1" & vbCrLf & "00:00:01,000 --> 00:00:02,000" & vbCrLf & "Déjà vu" & vbCrLf & "encore" & vbCrLf, Text.Encoding.GetEncoding(1252))
         Charge(sauve)
-        Assert.Equal("Déjà vu", Cellule(0, TEXTE))
+        Assert.Equal("Déjà vu|encore", Cellule(0, TEXTE))
+    End Sub
+
+    <Fact>
+    Public Sub Inserer_ou_dupliquer_la_reference_garde_le_texte_au_meme_debut_et_insere_la_suite()
+        Charge(Srt("1000 --> 2000|Un", "5000 --> 6000|Cinq"), Srt("1000 --> 2000|One", "3000 --> 4000|Two"))
+        ' An empty subtitle where one already starts leaves its text.
+        Selectionne(New Point(REF, 0))
+        Clique(F.CTM_pb_insert_st_vide)
+        Assert.Equal("Un", Cellule(0, TEXTE))
+        ' The duplicated reference replaces the text that starts with it, and the next one is inserted.
+        Selectionne(New Point(REF, 0), New Point(REF, 1))
+        Clique(F.CTM_pb_duplique_st)
+        Assert.Equal({"One", "Two", "Cinq"}, {Cellule(0, TEXTE), Cellule(1, TEXTE), Cellule(2, TEXTE)})
     End Sub
 
     <Fact>

@@ -7,7 +7,11 @@ Public Class VideoTests
         Programme.Ui(Sub() F.ChB_MontreVideo.Checked = True)
         ' No sound card here: SDL's dummy output lets ffplay print its "A-V:" times.
         Environment.SetEnvironmentVariable("SDL_AUDIODRIVER", "dummy")
+        ' The player finds its subtitle file even where a file dialog has left the process.
+        Dim dossier As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = Path.GetTempPath()
         Programme.Ui(Sub() F.BT_playVideo.PerformClick())
+        Environment.CurrentDirectory = dossier
         Assert.True(F.LectureVideo)
         Assert.Contains("Deux", File.ReadAllText(Resynchro.Module1.rep_application & "/Sub.srt"))
         Dim lecteur As Process = Process.GetProcessById(F.IdVideo)
