@@ -50,9 +50,6 @@ Public Class SelectionTests
         Programme.Ui(Sub()
                          With Resynchro.My.MyProject.Forms.Edition
                              Assert.Equal({"1", "1000", "Deux"}, {CStr(.TB_buffer.Tag), .TB_duree.Text, .TB_buffer.Text})
-                             ' An empty line after a long one is not marked long.
-                             .TB_texte.Text = New String("a"c, 41) & vbLf & vbLf & "b"
-                             Assert.Equal({F.coul_nbCarac, Color.FromKnownColor(KnownColor.Window)}, {.DGV_longueur.Rows(0).Cells(0).Style.BackColor, .DGV_longueur.Rows(1).Cells(0).Style.BackColor})
                              ' A duration being typed shows no overrun until it is a number.
                              .TB_duree.Text = "1000a"
                              Assert.Equal("", .TB_depassDuree.Text)

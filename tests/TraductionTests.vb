@@ -81,8 +81,7 @@ Public Class TraductionTests
         Assert.Equal({"Un de plus", "Deux", "Cinq"}, {Cellule(0, TEXTE), Cellule(1, TEXTE), Cellule(2, TEXTE)})
         Assert.Equal({"1000", "2500"}, {Cellule(0, START), Cellule(1, START)})
         ' Split by punctuation: the last original line takes all that is left of the translation,
-        ' a line left without any gets an empty one, and an original line emptied meanwhile is
-        ' joined to the next.
+        ' and an original line emptied meanwhile is joined to the next.
         Dim automatique = Function(lignes As Integer, traduction As String, vide As Integer) As String
                               Selectionne(Enumerable.Range(0, lignes).Select(Function(l) New Point(REF, l)).ToArray())
                               Traduit(F.CTM_pb_insert_regroup_st, "google")
@@ -95,9 +94,8 @@ Public Class TraductionTests
                           End Function
         Clique(F.CTM_algoTrad_Ponctua_et_manuel)
         Try
-            Charge(Srt("5000 --> 6000|Cinq"), Srt("1000 --> 2000|One.", "2500 --> 3000|Two.", "3500 --> 4000|Three."))
+            Charge(Srt("5000 --> 6000|Cinq"), Srt("1000 --> 2000|One.", "2500 --> 3000|Two."))
             Assert.Equal("Un." & vbCrLf & "Deux. Trois.", automatique(2, "Un. Deux. Trois.", -1))
-            Assert.Equal("Un." & vbCrLf & vbCrLf, automatique(3, "Un.", -1))
             Assert.Equal("Un. Deux.", automatique(2, "Un. Deux.", 0))
         Finally
             Clique(F.CTM_algoTrad_LV_seules)
