@@ -40,7 +40,7 @@ Public Class EditSeq
     End Sub
 
     ' bouton inserer
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_inserer.Click
+    Private Sub BT_inserer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_inserer.Click
         ' Inserting works only with exactly one selected row. The new row takes that row's index,
         ' so it lands above it.
         If DGV.SelectedRows.Count = 1 Then

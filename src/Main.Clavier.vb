@@ -23,7 +23,7 @@ Partial Public Class Main
         ' Set while envoi_enrichissement is sending keystrokes.
         If inhibKB Then Exit Sub
         Select Case e.KeyCode
-            Case Keys.NumPad0, Keys.NumPad1, Keys.NumPad2, Keys.NumPad3, Keys.NumPad4, Keys.NumPad5, Keys.NumPad6, Keys.NumPad7, posST8, Keys.NumPad9
+            Case Keys.NumPad0, Keys.NumPad1, Keys.NumPad2, Keys.NumPad3, Keys.NumPad4, Keys.NumPad5, Keys.NumPad6, Keys.NumPad7, Keys.NumPad8, Keys.NumPad9
                 If My.Computer.Keyboard.CtrlKeyDown Then
                     e.SuppressKeyPress = True
                     ' NumPad0 has key code 96, so NumPad5 (101) gives 5 and the command "\an5".

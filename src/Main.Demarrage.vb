@@ -94,14 +94,14 @@ Partial Public Class Main
     Dim oldVidY As Integer = 0
     Dim oldVidW As Integer = 0
     Dim oldVidH As Integer = 0
-    Public DUpdateForm2b As UpdateForm2Del2 = New UpdateForm2Del2(AddressOf UpdateForm2b)
+    Public Dmaj_curseur_video As maj_curseur_videoDel = New maj_curseur_videoDel(AddressOf maj_curseur_video)
     Public DApresStopVideo As ApresStopVideo = New ApresStopVideo(AddressOf apres_stop_video)
 
     Dim LastPosVideo As Integer = 0
     Public rep_video As String = ""
 
     Dim fichierAudio As String = ""
-    Public DUpdateForm2 As UpdateForm2Del = New UpdateForm2Del(AddressOf UpdateForm2)
+    Public Dmaj_extraction As maj_extractionDel = New maj_extractionDel(AddressOf maj_extraction)
     Public DintegreFormeOnde As integreFormeOndeDel = New integreFormeOndeDel(AddressOf integre_forme_onde)
     Dim duration As Integer = 0 'durée du fichier WAV en ms
 
@@ -111,7 +111,6 @@ Partial Public Class Main
     Dim borneDebut As Boolean = True
     Dim borneDep As Integer = 0
     Dim borneFin As Integer = 0
-    Dim posST8 As Integer = 104 'endroit dans le fichier wav ou le 1er bloc SoundTouch est écrit
 
     Dim inhib_selChange As Boolean = False
     Dim maxamount As Short = 0
@@ -148,7 +147,7 @@ Partial Public Class Main
     Dim recup_clipboardD As Drecup_clipboard = New Drecup_clipboard(AddressOf recup_clipboard)
     Dim aff_messD As Daffiche_mess = New Daffiche_mess(AddressOf affiche_mess)
 
-    Dim Lance_timer_clipboadD As DLance_timer_clipboard = New DLance_timer_clipboard(AddressOf lance_timer_clipboard)
+    Dim Lance_timer_clipboardD As DLance_timer_clipboard = New DLance_timer_clipboard(AddressOf lance_timer_clipboard)
 
     Dim navigateur As String = ""
     Dim ligneCommande As String = "--new-window "

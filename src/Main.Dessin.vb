@@ -135,7 +135,7 @@ Partial Public Class Main
         Dim nb_ecrans As Integer = Screen.AllScreens.Length
         Dim tailleEcran(nb_ecrans - 1) As Size
         Dim locationEcran(nb_ecrans - 1) As Point
-        Dim t1 As IntPtr
+        Dim hdc As IntPtr
 
         For f As Integer = 0 To nb_ecrans - 1
             Dim primaire As Boolean = Screen.AllScreens(f).Primary
@@ -143,10 +143,10 @@ Partial Public Class Main
             locationEcran(f) = Screen.AllScreens(f).Bounds.Location
         Next
         Try
-            t1 = GetDC(IntPtr.Zero)
-            ecranH = GetDeviceCaps(t1, 117)
-            ecranW = GetDeviceCaps(t1, 118)
-            ReleaseDC(IntPtr.Zero, t1)
+            hdc = GetDC(IntPtr.Zero)
+            ecranH = GetDeviceCaps(hdc, 117)
+            ecranW = GetDeviceCaps(hdc, 118)
+            ReleaseDC(IntPtr.Zero, hdc)
         Catch ex As Exception
             ' Without user32/gdi32 (Mono), the primary screen as Windows Forms reports it.
             ecranH = Screen.PrimaryScreen.Bounds.Height
@@ -156,7 +156,7 @@ Partial Public Class Main
 
     Public Sub DrawAudio()
 
-        Dim all_ok As Boolean = Timer_marqueur.Enabled
+        Dim marqueurActif As Boolean = Timer_marqueur.Enabled
         Dim DureeToDraw As Integer
         Dim delta As Single
         Dim SizeOfSpl As Integer
@@ -165,7 +165,7 @@ Partial Public Class Main
         If wavefile Is Nothing Then Exit Sub
         If ChB_MontreOndes.Checked = False Then Exit Sub
 
-        If all_ok Then
+        If marqueurActif Then
             Timer_marqueur.Stop()
         End If
 
@@ -227,7 +227,7 @@ Partial Public Class Main
         inhib = False
         Dessine_curseur_audio(oldPosition, True)
 
-        If all_ok Then
+        If marqueurActif Then
             Timer_marqueur.Start()
         End If
 
@@ -241,9 +241,9 @@ Partial Public Class Main
         If ChB_MontreOndes.Checked = False Then Exit Sub
 
         If formOnde.Count = 0 Then Exit Sub
-        Dim all_ok As Boolean = Timer_marqueur.Enabled
+        Dim marqueurActif As Boolean = Timer_marqueur.Enabled
 
-        If all_ok Then
+        If marqueurActif Then
             Timer_marqueur.Stop()
         End If
 
@@ -278,7 +278,7 @@ Partial Public Class Main
         Dessine_curseur_audio(oldPosition, True)
         PB_Draw.Image = picDraw
 
-        If all_ok Then
+        If marqueurActif Then
             Timer_marqueur.Start()
         End If
 

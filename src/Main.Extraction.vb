@@ -17,7 +17,7 @@ Partial Public Class Main
             Dim rep As DialogResult = MessageBox.Show("Abandonner le travail en cours ?", "Confirmez", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
             If rep = DialogResult.No Then Exit Sub
         End If
-        Dim fichiersane As New List(Of String)
+        Dim ondesAbandonnees As New List(Of String)
         ' Audio files of unsaved projects (a name containing "New" and no .xml beside them) are
         ' deleted before a name is chosen, so those names become free again.
         For Each fichier In Directory.GetFiles(rep_application & "\Projets")
@@ -26,14 +26,14 @@ Partial Public Class Main
                 Dim rep As String = Path.GetDirectoryName(fichier)
                 If nomFichier.Contains("New") Then
                     If Not File.Exists(rep & "\" & nomFichier & ".xml") Then
-                        fichiersane.Add(fichier)
+                        ondesAbandonnees.Add(fichier)
                     End If
                 End If
             End If
         Next
-        For pt = 0 To fichiersane.Count - 1
-            If Path.GetDirectoryName(fichiersane(pt)) = Path.Combine(rep_application, "Projets") Then
-                File.Delete(fichiersane(pt))
+        For pt = 0 To ondesAbandonnees.Count - 1
+            If Path.GetDirectoryName(ondesAbandonnees(pt)) = Path.Combine(rep_application, "Projets") Then
+                File.Delete(ondesAbandonnees(pt))
             End If
         Next
 
@@ -73,7 +73,7 @@ Partial Public Class Main
             DGV_textes.Rows.Clear()
             For ver = 0 To CB_zoomH.Items.Count - 1
                 If CB_zoomH.Text = CB_zoomH.Items(ver) Then
-                    grapheTime = d(ver)
+                    grapheTime = durees_zoom(ver)
                     niv_zoom = grapheTime / grapheW
                     bord_droit = grapheStart + grapheTime
                     Exit For
@@ -192,14 +192,14 @@ Partial Public Class Main
     Sub OutputHandler(ByVal sendingProcess As Object, ByVal outLine As DataReceivedEventArgs)
         If Not String.IsNullOrEmpty(outLine.Data) Then
             If InvokeRequired Then
-                Invoke(DUpdateForm2, outLine.Data)
+                Invoke(Dmaj_extraction, outLine.Data)
             Else
-                UpdateForm2(outLine.Data)
+                maj_extraction(outLine.Data)
             End If
         End If
     End Sub
 
-    Public Sub UpdateForm2(ByVal texte As String)
+    Public Sub maj_extraction(ByVal texte As String)
         If texte.Contains("Duration") Then
             ' This expects a line like "  Duration: 00:01:23.45, start: ..." in which the first
             ' colon is the one after Duration. The 8 characters after ": " give 00:01:23, so

@@ -10,7 +10,7 @@ Imports System.IO.MemoryMappedFiles
 Partial Public Class Main
     Inherits System.Windows.Forms.Form
 
-    Public Sub UpdateForm2b(texte As String)
+    Public Sub maj_curseur_video(texte As String)
         Try
             ' Handles status lines where the playback time in seconds comes before " A-V:". Lines
             ' without that marker, or with a "nan" time, leave the cursor where it is.
@@ -297,9 +297,9 @@ Partial Public Class Main
         If DGV_textes.Rows.Count <= 0 Then Exit Sub
         ' The suggested name comes from the resynced file first, then the reference, then the
         ' video name with .srt.
-        Dim ext As String = Path.GetFileName(nom_resync)
-        If ext = "" Then ext = Path.GetFileName(nom_ref)
-        If ext = "" Then ext = Path.GetFileNameWithoutExtension(fichierVideo) + ".srt"
+        Dim nom_propose As String = Path.GetFileName(nom_resync)
+        If nom_propose = "" Then nom_propose = Path.GetFileName(nom_ref)
+        If nom_propose = "" Then nom_propose = Path.GetFileNameWithoutExtension(fichierVideo) + ".srt"
         With SFD
             .Title = "Sauvegarder le sous-titre"
             If rep_sauv <> "" Then
@@ -307,7 +307,7 @@ Partial Public Class Main
             Else
                 .InitialDirectory = rep_application
             End If
-            .FileName = ext
+            .FileName = nom_propose
             .Filter = "Sous-titres | *.srt; | Tous fichiers |*.*;"
         End With
         If SFD.ShowDialog() = DialogResult.OK Then

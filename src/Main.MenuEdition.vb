@@ -3,8 +3,8 @@ Partial Public Class Main
 
     ' Delegates through which the worker threads (process output, translation sequences) reach
     ' the form on its own thread with Invoke.
-    Public Delegate Sub UpdateForm2Del(ByVal texte As String)
-    Public Delegate Sub UpdateForm2Del2(ByVal texte As String)
+    Public Delegate Sub maj_extractionDel(ByVal texte As String)
+    Public Delegate Sub maj_curseur_videoDel(ByVal texte As String)
     Public Delegate Sub integreFormeOndeDel()
     Public Delegate Sub ApresStopVideo()
     Public Delegate Function Drecup_clipboard() As String

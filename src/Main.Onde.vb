@@ -114,8 +114,8 @@ Partial Public Class Main
     Private Sub CTM_onde_zoom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CTM_onde_zoom.Click
         If Selection = Nothing OrElse fmtAvgBPS = 0 Then Exit Sub
         Dim duree As Double = (selFin - selDep) / fmtAvgBPS * 1000
-        Dim niveau As Integer = Array.FindIndex(d, Function(v) v >= duree)
-        If niveau < 0 Then niveau = d.Length - 1
+        Dim niveau As Integer = Array.FindIndex(durees_zoom, Function(v) v >= duree)
+        If niveau < 0 Then niveau = durees_zoom.Length - 1
         grapheStart = CInt(selDep / fmtAvgBPS * 1000)
         Dim avant As String = CB_zoomH.Text
         CB_zoomH.Text = CB_zoomH.Items(niveau)
@@ -125,7 +125,7 @@ Partial Public Class Main
     Private Sub CB_zoomH_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CB_zoomH.TextChanged
         Dim niveau As Integer = CB_zoomH.Items.IndexOf(CB_zoomH.Text)
         If niveau < 0 OrElse picDraw Is Nothing Then Exit Sub
-        grapheTime = d(niveau)
+        grapheTime = durees_zoom(niveau)
         niv_zoom = CSng(grapheTime / grapheW)
         bord_droit = grapheStart + grapheTime
         DureeWin = grapheTime / 1000

@@ -11,7 +11,7 @@ Partial Public Class Main
     Private Sub TSM_Fenetre_bing_Click(sender As Object, e As EventArgs) Handles TSM_Fenetre_bing.Click
 
         hdleFen = 0
-        Dim EtatMaxi As Boolean = False
+        Dim existe As Boolean = False
 
         Dim windowList As New ArrayList
         getWindowList(windowList, "")
@@ -26,7 +26,7 @@ Partial Public Class Main
                     Dim id As IntPtr = Convert.ToInt64(champsListe(1))
                     If champsListe(2).Contains(txtBing) Then
                         hdleFen = id
-                        EtatMaxi = True
+                        existe = True
                         Exit For
                     End If
                 Catch ex As Exception
@@ -99,7 +99,7 @@ sortie:
 
                 ' A window that was already open keeps its normal position and is only resized. A
                 ' window just launched is moved to the top-left corner.
-                If EtatMaxi = False Then
+                If existe = False Then
                     leftPosition = 0
                     topPosition = 0
                 End If
@@ -123,7 +123,7 @@ sortie:
     Private Sub TSM_Fenetre_reversoT_Click(sender As Object, e As EventArgs) Handles TSM_Fenetre_reversoT.Click
 
         hdleFen = 0
-        Dim EtatMaxi As Boolean = False
+        Dim existe As Boolean = False
 
         Dim windowList As New ArrayList
         getWindowList(windowList, "")
@@ -135,7 +135,7 @@ sortie:
                     Dim id As IntPtr = Convert.ToInt64(champsListe(1))
                     If champsListe(2).Contains(txtReversoT) Then
                         hdleFen = id
-                        EtatMaxi = True
+                        existe = True
                         Exit For
                     End If
                 Catch ex As Exception
@@ -193,7 +193,7 @@ sortie:
                 Dim largeur As Integer = tagWINDOWPLACEMENT.rcNormalPosition.Width - leftPosition
                 Dim hauteur As Integer = tagWINDOWPLACEMENT.rcNormalPosition.Height - topPosition
 
-                If EtatMaxi = False Then
+                If existe = False Then
                     leftPosition = 0
                     topPosition = 0
                 End If
@@ -219,7 +219,7 @@ sortie:
         ' and the translator menu ignore it. The log line reports the current translator
         ' unchanged.
         hdleRev = 0
-        Dim EtatMaxi As Boolean = False
+        Dim existe As Boolean = False
 
         Dim windowList As New ArrayList
         getWindowList(windowList, "")
@@ -231,7 +231,7 @@ sortie:
                     Dim id As IntPtr = Convert.ToInt64(champsListe(1))
                     If champsListe(2).Contains(txtReversoCtxt) Then
                         hdleRev = id
-                        EtatMaxi = True
+                        existe = True
                         Exit For
                     End If
                 Catch ex As Exception
@@ -288,7 +288,7 @@ sortie:
                 Dim largeur As Integer = tagWINDOWPLACEMENT.rcNormalPosition.Width - leftPosition
                 Dim hauteur As Integer = tagWINDOWPLACEMENT.rcNormalPosition.Height - topPosition
 
-                If EtatMaxi = False Then
+                If existe = False Then
                     leftPosition = 986
                     topPosition = 0
                 End If
@@ -565,7 +565,7 @@ sortie:
         sauve_config()
 
     End Sub
-    Private Sub Label1_Click(sender As Object, e As EventArgs) Handles Label_trad.Click
+    Private Sub Label_trad_Click(sender As Object, e As EventArgs) Handles Label_trad.Click
 
         ' Cursor.Position is in screen coordinates, which is what Show expects.
         CTM_algoTrad.Show(New System.Drawing.Point(Cursor.Position))

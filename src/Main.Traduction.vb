@@ -140,7 +140,7 @@ Partial Public Class Main
         Thread.Sleep(tempoBaseRevCtxt)
 
         ' ----- clipboard -----
-        Me.Invoke(Lance_timer_clipboadD)
+        Me.Invoke(Lance_timer_clipboardD)
 
     End Sub
 
@@ -591,12 +591,12 @@ Partial Public Class Main
         hdleFen = 0
         Dim existe As Boolean = False
 
-        Dim callback As New ArrayList
+        Dim windowList As New ArrayList
         ' Each entry is split on commas. Field 1 is read as the window handle and field 2 as the
         ' title searched for txtDeepL. Entries whose handle fails to convert are skipped.
-        Call getWindowList(callback, "")
-        For n = 0 To callback.Count - 1
-            Dim tmp() As String = callback(n).split(",")
+        Call getWindowList(windowList, "")
+        For n = 0 To windowList.Count - 1
+            Dim tmp() As String = windowList(n).split(",")
             If tmp(1) <> "" Then
                 Dim h As IntPtr
                 Try
@@ -616,7 +616,7 @@ Partial Public Class Main
 
         If hdleFen = 0 Then
             ' ------------------------------------------ ouvre navigateur avec deepL --------------------------------------------
-            Dim pression As Integer = 6
+            Dim cpt As Integer = 6
             Dim proc As New Process
 
             proc.StartInfo.FileName = navigateur
@@ -626,10 +626,10 @@ Partial Public Class Main
 
             ' recherche titre de la fenetre
             Do
-                Dim call1 As New ArrayList
-                Call getWindowList(call1, "")
-                For n = 0 To call1.Count - 1
-                    Dim tmp() As String = call1(n).split(",")
+                Dim windowList2 As New ArrayList
+                Call getWindowList(windowList2, "")
+                For n = 0 To windowList2.Count - 1
+                    Dim tmp() As String = windowList2(n).split(",")
                     If tmp(1) <> "" Then
                         Dim h As IntPtr
                         Try
@@ -646,8 +646,8 @@ Partial Public Class Main
                     End If
                 Next
 
-                pression -= 1
-                If pression <= 0 Then
+                cpt -= 1
+                If cpt <= 0 Then
                     Exit Do
                 End If
 
@@ -708,10 +708,10 @@ Partial Public Class Main
         hdleFen = 0
         Dim existe As Boolean = False
 
-        Dim callback As New ArrayList
-        Call getWindowList(callback, "")
-        For n = 0 To callback.Count - 1
-            Dim tmp() As String = callback(n).split(",")
+        Dim windowList As New ArrayList
+        Call getWindowList(windowList, "")
+        For n = 0 To windowList.Count - 1
+            Dim tmp() As String = windowList(n).split(",")
             If tmp(1) <> "" Then
                 Dim h As IntPtr
                 Try
@@ -731,7 +731,7 @@ Partial Public Class Main
 
         If hdleFen = 0 Then
             ' ------------------------------------------ ouvre navigateur avec google --------------------------------------------
-            Dim pression As Integer = 6
+            Dim cpt As Integer = 6
             Dim proc As New Process
 
             proc.StartInfo.FileName = navigateur
@@ -740,10 +740,10 @@ Partial Public Class Main
 
             ' recherche titre de la fenetre
             Do
-                Dim call1 As New ArrayList
-                Call getWindowList(call1, "")
-                For n = 0 To call1.Count - 1
-                    Dim tmp() As String = call1(n).split(",")
+                Dim windowList2 As New ArrayList
+                Call getWindowList(windowList2, "")
+                For n = 0 To windowList2.Count - 1
+                    Dim tmp() As String = windowList2(n).split(",")
                     If tmp(1) <> "" Then
                         Dim h As IntPtr
                         Try
@@ -760,8 +760,8 @@ Partial Public Class Main
                     End If
                 Next
 
-                pression -= 1
-                If pression <= 0 Then
+                cpt -= 1
+                If cpt <= 0 Then
                     Exit Do
                 End If
 

@@ -226,7 +226,7 @@ Partial Public Class Main
                 sequence_reverso()
             Else
                 sequence_bing()
-                If mode = "test" Then Invoke(aff_messD, "Texte traduit: " & recup_pressePapier()) Else Invoke(Lance_timer_clipboadD)
+                If mode = "test" Then Invoke(aff_messD, "Texte traduit: " & recup_pressePapier()) Else Invoke(Lance_timer_clipboardD)
             End If
         Catch ex As Exception
             ' Without the translator window (or its keys) the run stops here.

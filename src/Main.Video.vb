@@ -44,7 +44,7 @@ Partial Public Class Main
                     If Zm > l - 1 Then Zm = l - 1
                     CB_zoomH.SelectedItem = Zm
                     CB_zoomH.Text = CB_zoomH.Items(Zm)
-                    grapheTime = d(Zm)
+                    grapheTime = durees_zoom(Zm)
                     ' Milliseconds per pixel. Example: 20000 ms over 800 pixels gives 25.
                     niv_zoom = CSng(grapheTime / grapheW)
                     grapheStart = CInt(PosCurseur_aT - PosSouris * niv_zoom)
@@ -587,11 +587,11 @@ Partial Public Class Main
             If InvokeRequired Then
                 Try
 
-                    Invoke(DUpdateForm2b, New [Object]() {outLine.Data})
-                Catch gdfgd As Exception
+                    Invoke(Dmaj_curseur_video, New [Object]() {outLine.Data})
+                Catch ex As Exception
                 End Try
             Else
-                UpdateForm2b(outLine.Data)
+                maj_curseur_video(outLine.Data)
             End If
         End If
     End Sub
