@@ -50,7 +50,6 @@ Public Class Edition
                 ' below depends on that index.
                 DGV_longueur.Rows.Add(lg.ToString)
                 DGV_longueur.ClearSelection()
-                Dim normal As Color = Color.FromKnownColor(KnownColor.Window)
 
                 ' A lone line may hold 37 characters; when there are several lines, each may hold
                 ' 40. Empty lines count in t.Length.

@@ -583,7 +583,6 @@ Partial Public Class Main
 
     Private Sub suppression_ligne()
         ' A selected cell in any column other than text is counted as a reference row.
-        Dim collect As DataGridViewSelectedCellCollection = DGV_textes.SelectedCells
         Dim nombre As Integer = DGV_textes.SelectedCells.Count
         If nombre > 0 Then
             Dim num_lignes_txt As New ArrayList

@@ -18,7 +18,7 @@ Partial Public Class Main
 
             Dim array(,) As String
             Try
-                array = CType(s.Deserialize(strm), String(,))
+                array = s.Deserialize(strm)
             Finally
                 strm.Close()
             End Try
@@ -132,16 +132,7 @@ Partial Public Class Main
     End Sub
 
     Public Sub TaillesEcrans()
-        Dim nb_ecrans As Integer = Screen.AllScreens.Length
-        Dim tailleEcran(nb_ecrans - 1) As Size
-        Dim locationEcran(nb_ecrans - 1) As Point
         Dim hdc As IntPtr
-
-        For f As Integer = 0 To nb_ecrans - 1
-            Dim primaire As Boolean = Screen.AllScreens(f).Primary
-            tailleEcran(f) = Screen.AllScreens(f).Bounds.Size
-            locationEcran(f) = Screen.AllScreens(f).Bounds.Location
-        Next
         Try
             hdc = GetDC(IntPtr.Zero)
             ecranH = GetDeviceCaps(hdc, 117)
@@ -179,7 +170,6 @@ Partial Public Class Main
         deltInSpl = delta / SizeOfSpl
 
         Dim midHauteur As Integer = picDraw.Height / 2
-        Dim midChannels As Integer = channels / 2
 
         Dim buffdeb As Integer = (debutDatas + EchDebFen) And &HFFFFFFFC
 

@@ -334,7 +334,6 @@ Partial Public Class Main
                         ' Integer rounds.
                         Dim decalage As Integer = 1.2 * niv_zoom
                         Dim pos2 As Integer
-                        Dim lectureEnCours As Boolean = LectureVideo
                         ' The first press records the start and only draws a cursor. The second
                         ' press closes the subtitle and rearms for a new start.
                         If borneDebut Then
@@ -358,7 +357,6 @@ Partial Public Class Main
                 Case System.Windows.Forms.Keys.W
                     If LectureVideo = True Or BT_play.Tag = "Play" Then
                         Dim decalage As Integer = 1.2 * niv_zoom
-                        Dim lectureEnCours As Boolean = LectureVideo
                         Dim pos2 As Integer
                         e.SuppressKeyPress = True
                         If borneDebut Then
@@ -367,8 +365,7 @@ Partial Public Class Main
                             pos2 = (borneDep - grapheStart) / niv_zoom
                             Dessine_curseur_audio(pos2, False)
                         Else
-                            Dim locpos = OffsetCurseurVideo
-                            borneFin = grapheStart + locpos - decalage
+                            borneFin = grapheStart + OffsetCurseurVideo - decalage
                             Dim pos As Integer = (borneFin - grapheStart) / niv_zoom
                             Dim buf As New List(Of String)
                             buf.Add(borneDep.ToString & "][" & borneFin.ToString & "][")

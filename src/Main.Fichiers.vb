@@ -26,8 +26,7 @@ Partial Public Class Main
                     OffsetCurseurVideo = (Val(pos) * 1000 - grapheStart)
                     LastPosVideo = OffsetCurseurVideo
                     offsetStart = OffsetCurseurVideo / niv_zoom
-                    Dim newPosition = OffsetCurseurVideo / niv_zoom
-                    oldPosition = newPosition
+                    oldPosition = OffsetCurseurVideo / niv_zoom
                     Dessine_curseur_audio(oldPosition, True)
 
 
@@ -89,7 +88,7 @@ Partial Public Class Main
         ' Logging and the hook state change only when the foreground window changes, not on every
         ' tick.
         If handle_pp <> handle_ant Then
-            TB_log.AppendText(vbCrLf + "nom processus: " + nom_processus.ToString + vbCrLf)
+            TB_log.AppendText(vbCrLf + "nom processus: " + nom_processus + vbCrLf)
             TB_log.AppendText("handle fenêtre: " + handle_pp.ToString + vbCrLf)
             TB_log.AppendText("Titre fenêtre: " + titre_fenetre + vbCrLf)
 

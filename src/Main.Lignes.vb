@@ -449,7 +449,6 @@ endproc:
 	Sub MN_undo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MN_undo.Click, BT_undo.Click
 		Dim tableau_temp(,) As String
 		Dim selected_cells As List(Of Point)
-		Dim List_temp As List(Of Point)
 		Dim po As Point
 
 		' Any installed hook is removed here. A new hook is always created and installed at the
@@ -487,7 +486,7 @@ endproc:
 			GoTo skip
 		End If
 
-		tableau_temp = CType(undo(Pt_undo), String(,))
+		tableau_temp = undo(Pt_undo)
 		inhib_selChange = True
 
 		selected_cells = New List(Of Point)
@@ -527,8 +526,7 @@ endproc:
 		inhib_cellValueChange = False
 		If selected_cells.Count > 0 Then
 			For i As Integer = 0 To selected_cells.Count - 1
-				List_temp = selected_cells
-				po = New Point(List_temp(i))
+				po = selected_cells(i)
 				If po.X < DGV_textes.Rows.Count Then
 					DGV_textes.Rows(po.X).Cells(po.Y).Selected = True
 				End If

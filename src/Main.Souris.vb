@@ -379,7 +379,7 @@ Partial Public Class Main
             MMove = True
 
             Try
-                Dim i As Integer, j As Integer
+                Dim i As Integer
 
                 Dim mpoint As Point = New Point(e.X, e.Y)
                 ' multi-sélection
@@ -490,10 +490,10 @@ Partial Public Class Main
                             ' italic tags and {\an1} to {\an9} tags; e.g. "-<i>Bonjour</i>|Salut"
                             ' adds " [7] [5]". Empty parts add nothing.
                             If DGV_textes.Rows(idx).Cells(Col_texte.Name).Style.BackColor = Color.Yellow Then
-                                Dim c As String() = CStr(DGV_textes.Rows(idx).Cells(Col_texte.Name).Value).Split(CType("|", Char))
+                                Dim c As String() = CStr(DGV_textes.Rows(idx).Cells(Col_texte.Name).Value).Split("|"c)
                                 For k = 0 To c.Length - 1
                                     If c(k) <> "" Then
-                                        Dim txt As String = c(k).TrimStart(CType("-", Char))
+                                        Dim txt As String = c(k).TrimStart("-"c)
                                         txt = txt.Replace("<i>", "").Replace("</i>", "").Replace("{\an1}", "").Replace("{\an2}", "").Replace("{\an3}", "").Replace("{\an4}", "").Replace("{\an5}", "").Replace("{\an6}", "").Replace("{\an7}", "").Replace("{\an8}", "").Replace("{\an9}", "")
                                         Dim t As String = " [" + txt.Length.ToString + "]"
                                         TB_rappel_texte.AppendText(t)

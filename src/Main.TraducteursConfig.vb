@@ -91,11 +91,6 @@ sortie:
 
                 Dim leftPosition As Integer = tagWINDOWPLACEMENT.rcNormalPosition.Left
                 Dim topPosition As Integer = tagWINDOWPLACEMENT.rcNormalPosition.Top
-                ' rcNormalPosition is read here as a Win32 RECT, so Width holds the right edge and
-                ' Height the bottom edge. Subtracting left and top gives the size: left 100 and
-                ' right 1086 give 986.
-                Dim largeur As Integer = tagWINDOWPLACEMENT.rcNormalPosition.Width - leftPosition
-                Dim hauteur As Integer = tagWINDOWPLACEMENT.rcNormalPosition.Height - topPosition
 
                 ' A window that was already open keeps its normal position and is only resized. A
                 ' window just launched is moved to the top-left corner.
@@ -190,8 +185,6 @@ sortie:
 
                 Dim leftPosition As Integer = tagWINDOWPLACEMENT.rcNormalPosition.Left
                 Dim topPosition As Integer = tagWINDOWPLACEMENT.rcNormalPosition.Top
-                Dim largeur As Integer = tagWINDOWPLACEMENT.rcNormalPosition.Width - leftPosition
-                Dim hauteur As Integer = tagWINDOWPLACEMENT.rcNormalPosition.Height - topPosition
 
                 If existe = False Then
                     leftPosition = 0
@@ -285,8 +278,6 @@ sortie:
 
                 Dim leftPosition As Integer = tagWINDOWPLACEMENT.rcNormalPosition.Left
                 Dim topPosition As Integer = tagWINDOWPLACEMENT.rcNormalPosition.Top
-                Dim largeur As Integer = tagWINDOWPLACEMENT.rcNormalPosition.Width - leftPosition
-                Dim hauteur As Integer = tagWINDOWPLACEMENT.rcNormalPosition.Height - topPosition
 
                 If existe = False Then
                     leftPosition = 986
@@ -568,7 +559,7 @@ sortie:
     Private Sub Label_trad_Click(sender As Object, e As EventArgs) Handles Label_trad.Click
 
         ' Cursor.Position is in screen coordinates, which is what Show expects.
-        CTM_algoTrad.Show(New System.Drawing.Point(Cursor.Position))
+        CTM_algoTrad.Show(Cursor.Position)
 
     End Sub
     ''' <summary>

@@ -666,8 +666,6 @@ Partial Public Class Main
 
                 Dim posG As Integer = c.rcNormalPosition.Left
                 Dim posH As Integer = c.rcNormalPosition.Top
-                Dim laLarg As Integer = c.rcNormalPosition.Width - posG
-                Dim laHaut As Integer = c.rcNormalPosition.Height - posH
 
                 ' A window opened just now is moved to the top-left corner. A window that was
                 ' already open keeps its position and only gets the fixed size.
@@ -779,8 +777,6 @@ Partial Public Class Main
 
                 Dim posG As Integer = c.rcNormalPosition.Left
                 Dim posH As Integer = c.rcNormalPosition.Top
-                Dim laLarg As Integer = c.rcNormalPosition.Width - posG
-                Dim laHaut As Integer = c.rcNormalPosition.Height - posH
 
                 If Not existe Then
                     posG = 0

@@ -136,8 +136,6 @@ Partial Public Class Main
         Select Case DGV_textes.SelectedCells.Count
             Case 1
                 CTM_pb_del_comble.Visible = True
-                Dim c1 = DGV_textes.SelectedCells(0).ColumnIndex
-                Dim ctxt = ztexte
                 If DGV_textes.SelectedCells(0).ColumnIndex = zref Then
                     CTM_pb_sep01.Visible = True
                     CTM_pb_sep02.Visible = True
@@ -237,10 +235,6 @@ Partial Public Class Main
     Public Sub MontreCacheFV()
         If AfficheVideo Then
             inhibSplitter = True
-            Dim redraw As Boolean = False
-            If SC1.Width < LargeurVideo + 20 Or SC0.Height < HauteurVideo + 20 Then
-                redraw = True
-            End If
             SC1.SplitterDistance = SC1.Width - LargeurVideo - 4
             Dim W, H As Integer
             W = LargeurVideo
@@ -348,8 +342,6 @@ Partial Public Class Main
             borneDebut = True
             Exit Sub
         End If
-        Dim deb = grapheStart
-        Dim fin = grapheStart + grapheTime
         Dim ind1 As Integer = -1
         Dim ind2 As Integer = -1
 
@@ -460,7 +452,6 @@ Partial Public Class Main
         ' Example: 3723500 ms gives "01:02:03".
         Dim temps As New TimeSpan(0, 0, 0, 0, grapheStart + OffsetCurseurVideo)
         Dim sTmp = temps.Hours.ToString("00") + ":" + temps.Minutes.ToString("00") + ":" + temps.Seconds.ToString("00")
-        Dim duree = CStr(Math.Round(grapheTime / 1000))
         'démarre ps si besoin positionne la fenetre video
         If MN_cf_fenetreFree.Checked = False Then
             positionne_lecteur_dans_interface()
@@ -468,10 +459,9 @@ Partial Public Class Main
         If fichierVideo <> "" Then
             Dim sub_texte As String = ""
             If AvecSub Then
-                Dim srt As String = "Sub.srt"
                 ' The subtitle file is named without a folder: the player runs in the program's
                 ' folder, where it is written.
-                sub_texte = " -vf ""subtitles=" & srt & """"
+                sub_texte = " -vf ""subtitles=Sub.srt"""
             End If
             Panel_masque.BackColor = Color.Navy
             Dim param As String = ""
@@ -581,13 +571,13 @@ Partial Public Class Main
     End Sub
     Public Sub OutputHandler2(ByVal sendingProcess As Object, ByVal outLine As DataReceivedEventArgs)
         ' A null line marks the end of the stream; empty lines are skipped.
-        If Not [String].IsNullOrEmpty(outLine.Data) Then
+        If Not String.IsNullOrEmpty(outLine.Data) Then
             ' Output arrives on a worker thread and is passed to the UI thread. Errors during
             ' Invoke, such as while the form closes, are ignored.
             If InvokeRequired Then
                 Try
 
-                    Invoke(Dmaj_curseur_video, New [Object]() {outLine.Data})
+                    Invoke(Dmaj_curseur_video, New Object() {outLine.Data})
                 Catch ex As Exception
                 End Try
             Else
