@@ -26,9 +26,9 @@ Partial Public Class Main
             Case Keys.NumPad0, Keys.NumPad1, Keys.NumPad2, Keys.NumPad3, Keys.NumPad4, Keys.NumPad5, Keys.NumPad6, Keys.NumPad7, Keys.NumPad8, Keys.NumPad9
                 If My.Computer.Keyboard.CtrlKeyDown Then
                     e.SuppressKeyPress = True
-                    ' NumPad0 has key code 96, so NumPad5 (101) gives 5 and the command "\an5".
+                    ' NumPad5 gives 5 and the command "\an5".
                     ' "\an0" removes an existing tag instead of adding one.
-                    Dim valeur As Integer = e.KeyCode - 96
+                    Dim valeur As Integer = e.KeyCode - Keys.NumPad0
                     Dim commande As String = "\an" + valeur.ToString
                     envoi_enrichissement(commande)
                     If LectureVideo Then
@@ -465,10 +465,10 @@ Partial Public Class Main
         ElseIf data.KeyCode = Keys.Space Then
             SendKeys.Send(" ")
         Else
-            ' Key down, then key up (flag 2 is KEYEVENTF_KEYUP). The key code is cast to a byte,
-            ' which holds any key code without modifier bits.
-            keybd_event(CByte(data.KeyCode), 0, 0, 0)
-            keybd_event(CByte(data.KeyCode), 0, 2, 0)
+            ' Key down, then key up. The key code is cast to a byte, which holds any key code
+            ' without modifier bits.
+            keybd_event(CByte(data.KeyCode), 0, KEYEVENTF_KEYDOWN, 0)
+            keybd_event(CByte(data.KeyCode), 0, KEYEVENTF_KEYUP, 0)
         End If
         ' Takes focus back after the keystroke has been replayed.
         SetForegroundWindow(Me.Handle)

@@ -311,7 +311,7 @@ note2:
 			' empty, and the next entry of the list is handled.
 			For j = 0 To DGV_textes.Rows.Count - 1
 				If i_ref = Val(DGV_textes.Rows(j).Cells(Col_txt_start.Name).Value) Then
-					If s_new <> "" Then DGV_textes.Rows(j).Cells(6).Value = s_new
+					If s_new <> "" Then DGV_textes.Rows(j).Cells(Col_texte.Name).Value = s_new
 					file_txt_ok = True
 					GoTo endproc
 				End If
@@ -340,31 +340,31 @@ note2:
 				GoTo endproc
 			End If
 			If DGV_textes.Rows(position).Cells(col_ligne.Name).Value <> "-" Then
-				' Shifts by positional cell indices 2 to 6, overwriting the trailing placeholder.
+				' Shifts the cells from Col_debut to Col_texte, overwriting the trailing placeholder.
 				' The row count does not grow here.
 				For j = DGV_textes.Rows.Count - 2 To position Step -1
-					DGV_textes.Rows(j + 1).Cells(2).Value = DGV_textes.Rows(j).Cells(2).Value
-					DGV_textes.Rows(j + 1).Cells(3).Value = DGV_textes.Rows(j).Cells(3).Value
-					DGV_textes.Rows(j + 1).Cells(4).Value = DGV_textes.Rows(j).Cells(4).Value
-					DGV_textes.Rows(j + 1).Cells(5).Value = DGV_textes.Rows(j).Cells(5).Value
-					DGV_textes.Rows(j + 1).Cells(6).Value = DGV_textes.Rows(j).Cells(6).Value
-					If DGV_textes.Rows(j + 1).Cells(2).Value <> "" Then
-						DGV_textes.Rows(j + 1).Cells(0).Value = (j + 2).ToString
+					DGV_textes.Rows(j + 1).Cells(Col_debut.Name).Value = DGV_textes.Rows(j).Cells(Col_debut.Name).Value
+					DGV_textes.Rows(j + 1).Cells(Col_fin.Name).Value = DGV_textes.Rows(j).Cells(Col_fin.Name).Value
+					DGV_textes.Rows(j + 1).Cells(Col_txt_start.Name).Value = DGV_textes.Rows(j).Cells(Col_txt_start.Name).Value
+					DGV_textes.Rows(j + 1).Cells(Col_txt_stop.Name).Value = DGV_textes.Rows(j).Cells(Col_txt_stop.Name).Value
+					DGV_textes.Rows(j + 1).Cells(Col_texte.Name).Value = DGV_textes.Rows(j).Cells(Col_texte.Name).Value
+					If DGV_textes.Rows(j + 1).Cells(Col_debut.Name).Value <> "" Then
+						DGV_textes.Rows(j + 1).Cells(col_ligne.Name).Value = (j + 2).ToString
 					End If
 				Next
 			End If
 
-			DGV_textes.Rows(position).Cells(0).Value = (position + 1).ToString
-			DGV_textes.Rows(position).Cells(1).Value = (position + 1).ToString
+			DGV_textes.Rows(position).Cells(col_ligne.Name).Value = (position + 1).ToString
+			DGV_textes.Rows(position).Cells(Col_ligne_ref.Name).Value = (position + 1).ToString
 			ts = New TimeSpan(0, 0, 0, 0, CInt(Val(ligne(0))))
 			' Example: 3723004 ms gives "01:02:03.004". Days are dropped, so 25 hours shows as
 			' "01".
-			DGV_textes.Rows(position).Cells(2).Value = ts.Hours.ToString("00") & ":" & ts.Minutes.ToString("00") & ":" & ts.Seconds.ToString("00") & "." & ts.Milliseconds.ToString("000")
+			DGV_textes.Rows(position).Cells(Col_debut.Name).Value = ts.Hours.ToString("00") & ":" & ts.Minutes.ToString("00") & ":" & ts.Seconds.ToString("00") & "." & ts.Milliseconds.ToString("000")
 			ts = New TimeSpan(0, 0, 0, 0, CInt(Val(ligne(1))))
-			DGV_textes.Rows(position).Cells(3).Value = ts.Hours.ToString("00") & ":" & ts.Minutes.ToString("00") & ":" & ts.Seconds.ToString("00") & "." & ts.Milliseconds.ToString("000")
-			DGV_textes.Rows(position).Cells(4).Value = ligne(0)
-			DGV_textes.Rows(position).Cells(5).Value = ligne(1)
-			DGV_textes.Rows(position).Cells(6).Value = s_new
+			DGV_textes.Rows(position).Cells(Col_fin.Name).Value = ts.Hours.ToString("00") & ":" & ts.Minutes.ToString("00") & ":" & ts.Seconds.ToString("00") & "." & ts.Milliseconds.ToString("000")
+			DGV_textes.Rows(position).Cells(Col_txt_start.Name).Value = ligne(0)
+			DGV_textes.Rows(position).Cells(Col_txt_stop.Name).Value = ligne(1)
+			DGV_textes.Rows(position).Cells(Col_texte.Name).Value = s_new
 			file_txt_ok = True
 			' Long-line marking and redrawing run once per inserted entry.
 			If MN_longueurLigne.Checked Then
@@ -454,7 +454,7 @@ endproc:
 		' Any installed hook is removed here. A new hook is always created and installed at the
 		' end, and failures on either side are ignored.
 		If Not KeybHook Is Nothing Then
-			If KeybHook.State = 1 Then
+			If KeybHook.State = HookState.Installed Then
 				Try
 					KeybHook.RemoveHook()
 				Catch ex As Exception
